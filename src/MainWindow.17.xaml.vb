@@ -1,0 +1,4 @@
+Partial Public Class MainWindow
+    Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
+
+End Class

@@ -1,0 +1,5 @@
+Imports System.Media
+Partial Public Class MainWindow
+    Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
+
+End Class

@@ -1,0 +1,6 @@
+Imports Microsoft.Windows.Controls.Ribbon
+
+Partial Public Class MainWindow
+    Inherits RibbonWindow
+
+End Class

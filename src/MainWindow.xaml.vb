@@ -1,0 +1,637 @@
+Imports System.ComponentModel
+Imports System.Windows.Threading
+
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class MainWindow
+    Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
+
+#Region "Classes"
+
+    'Taal
+    Public _Mijn_taal As String
+
+
+    'opstarten
+
+    'Geopende lijsten
+
+    ''' <summary>
+    ''' The current page is identified by a string, so every check against it must use exactly
+    ''' the same spelling. A misspelled page name still compiles and simply never matches.
+    ''' </summary>
+    Public welke_pagina_nu As String
+
+    'Oefeningen starten
+    'de aftellen tijdens een oefening aftellen
+
+    ''' <summary>
+    ''' Array fields stay Nothing until assigned, so indexing one before it is filled throws
+    ''' NullReferenceException. Indices start at 0.
+    ''' </summary>
+    Private RBtn_leren_meerkeuze As System.Windows.Controls.RadioButton()
+    Private Btn_instellingen As System.Windows.Controls.Button()
+    ''' <summary>
+    ''' An array of the nine choice buttons holds at most nine entries, indexed 0 to 8.
+    ''' </summary>
+    Private Rbtn_keuze_oef_meerkeuze As System.Windows.Controls.RadioButton()
+
+    'stem kindvriendelijke modus
+    Public RBtn_keuze_stem_kindversie As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton()
+    'vloeden updates functies stem_1
+    Private lbl_updates_stem_i As System.Windows.Controls.Label()
+    ''' <summary>
+    ''' These per-voice arrays run alongside the ten per-voice update rows, Grid_updates_stem_1
+    ''' to Grid_updates_stem_10. One index must mean the same voice in every array, or a version
+    ''' or status lands on the wrong row.
+    ''' </summary>
+    Private grid_updates_stem_i As System.Windows.Controls.Grid()
+    Private lbl_nieuwste_versie_stem_i As System.Windows.Controls.Label()
+    Private lbl_huidige_versie_stem_i As System.Windows.Controls.Label()
+    Private lbl_status_download_stem_i As System.Windows.Controls.Label()
+    Private btn_download_stem_i As System.Windows.Controls.Button()
+    'van ribbon toevoegen onderdelen
+    '-1-afsluiten_van_buitenaf
+    ''' <summary>
+    ''' DispatcherTimer raises Tick on the UI thread, so handlers may update controls directly,
+    ''' but a long handler freezes the window. A timer keeps ticking until Stop is called or
+    ''' IsEnabled is set to False, even after its page is hidden.
+    ''' </summary>
+    Private Timer_oef As DispatcherTimer
+    Private Timer_programma As DispatcherTimer
+    '---algemene variabelen---
+    Private lijsten_met_komma As String
+    Private locatie_ As String
+    Private wat As String
+    Private tijd_recetten_status As Integer
+    Private oefeningen_voorlopig As Integer
+
+    'download kindvriendelijk modus (automatisch)
+    Private plaats_opgeslagen_download_installer As String
+
+    '-1controleren op updates van Examorgana
+    '----algemeen
+    'Informatie over de laatste version
+    'nieuwste versie downloaden van examorgana
+    Private controleren_op_updates_nummer As String
+
+    'extra informatie over de nieuwste versie van Examorgana
+    Private extra_info As String
+
+    '----downloaden
+    Private downloaden_nummer As String
+
+    'controleren op updates van uitbreidingen
+
+    '----algemene variabelen----
+    Private welke_stem_update_downloaden As Integer
+
+    'downloaden 
+    '----algemene variabelen----
+
+
+    'feedback verzenden
+    Private antwoord_bgw_feedback As String
+
+    ''' <summary>
+    ''' DoWork cannot read the feedback controls. The name, address, remark and time a worker
+    ''' sends therefore have to be copied into fields like these on the UI thread before
+    ''' RunWorkerAsync is called.
+    ''' </summary>
+    Private naam As String
+    Private email As String
+    Private opmerking As String
+    Private tijd As String
+
+    'feedback antwoord
+
+    'gegevens_kindvriendelijke_versies(0,i):installer gedownload(0,i)
+    'gegevens_kindvriendelijke_versies(1,i):instalaler geinstalleerd(1,i)
+    'gegevens_kindvriendelijke_versies(2,i):Stemmen geinstalleerd( vanaf versie examorgana 3.3.0.0)
+
+    Public startlocatie_kindvriendelijke_modus As String  'onder locatie wachten we tot examorgana is afgesloten.
+
+    'startscherm www
+    'kindvrieldelijke versie: kunnen ze worden weergegeven.
+    'feedback
+
+    'Converteren
+    '-- bgw_converteren
+
+    'oefening nu starten:
+    Private oef_nu_richting As String
+    Private oef_nu_steekproef As Integer
+    ''' <summary>
+    ''' This option is stored as a String, while the start page offers it as a check box. Every
+    ''' reader must compare against exactly the text the writer stored.
+    ''' </summary>
+    Private oef_nu_fouten_herhalen As String
+    Private oef_nu_spelfouten As String
+    ''' <summary>
+    ''' The multiple-choice page has only nine choice buttons, Rbtn_keuze1 to Rbtn_keuze9, so a
+    ''' count above 9 has no control to show the extra choices. With 4 choices, buttons 5 to 9
+    ''' stay unused.
+    ''' </summary>
+    Private oef_nu_aantal_keuzes As Integer
+    Private oef_nu_manier As Integer
+
+#Region "registreren"
+    '-- bgw_registreren
+    Private document_inhoud_registratie1 As String
+    Private naam_registratie As String
+    Private document_inhoud_registratie As String
+
+#End Region
+#End Region
+#Region "Oefeningen maken"
+    ''' <summary>
+    ''' met deze verander je welke rijen in lijsten makenzijnweergegeven.
+    ''' </summary>
+    Private zoeken_bgw_txt_zoeken_lijst_maken As String
+    '--bgw_zoeken_lijsten_maken
+#End Region
+
+#Region "Controls"
+    Friend WithEvents Hoofd_Window As MainWindow
+    ''' <summary>
+    ''' Brushes taken with StaticResource are resolved once. Only DynamicResource references
+    ''' follow when this dictionary is replaced or changed.
+    ''' </summary>
+    Friend WithEvents huidige_thema As System.Windows.ResourceDictionary
+    Friend WithEvents Basis_layout As System.Windows.Controls.Grid
+    Friend WithEvents Ribbon_plaats As System.Windows.Controls.RowDefinition
+    Friend WithEvents Inhoud_plaats As System.Windows.Controls.RowDefinition
+    Friend WithEvents Statusbalk_plaats As System.Windows.Controls.RowDefinition
+    Friend WithEvents Ribbon As Microsoft.Windows.Controls.Ribbon.Ribbon
+    Friend WithEvents Btn_Qact_home As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_QACT_openen As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_QACT_opslaan As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_QACT_opslaan_als As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Application_Menu As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenu
+    Friend WithEvents RAMBtn_openen As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents RAMBtn_opslaan As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents RAMBtn_opslaan_als As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents lbl_titel_recentelijsten As System.Windows.Controls.Label
+    Friend WithEvents Grid_recentelijsten As System.Windows.Controls.DataGrid
+    Friend WithEvents lbl_copyright_ribbonmenu As System.Windows.Controls.Label
+    ''' <summary>
+    ''' A contextual tab shows only while its group is Visible and the tab's
+    ''' ContextualTabGroupHeader matches this group's Header. Hiding the group hides its tabs.
+    ''' </summary>
+    Friend WithEvents RCTab_extras_oefeningen As Microsoft.Windows.Controls.Ribbon.RibbonContextualTabGroup
+    Friend WithEvents RCTab_afdrukken As Microsoft.Windows.Controls.Ribbon.RibbonContextualTabGroup
+    Friend WithEvents RCTab_converter As Microsoft.Windows.Controls.Ribbon.RibbonContextualTabGroup
+    Friend WithEvents tab_Bestand As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_vensters As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_nieuw_venster As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_sluiten_venster As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_sluiten_alle_venster As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_lijsten_start As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_lijst_openen_bestand As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_opslaan_actieve_lijsten As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_opslaan_als_actieve_lijsten As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_lijst_openen_toevoegen As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents btn_lijsten_sluiten As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_lijsten As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_lijsten_maken As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_nieuwe_lijst As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_lijsten_aanpassen As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_lijst_aanpassen As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_lijst_openen_toevoegen_lijsten As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_verwisselen_kollommen As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_rij_toevoegen_lijsten_maken As System.Windows.Controls.Button
+    Friend WithEvents Btn_rij_verwijderen_lijsten_maken As System.Windows.Controls.Button
+    Friend WithEvents Rbngroup_zoeken_lijst As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_Alle_rijen_weergeven_lijsten_maken As System.Windows.Controls.Button
+    Friend WithEvents Rbngroup_extras_lijsten As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_weergeven_verbergen_hint_fouten_lijsten_maken As System.Windows.Controls.Button
+    Friend WithEvents Rbngroup_converteren As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents btn_conver_word As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents btn_lijsten_converteren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_sluiten As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents btn_actieve_lijst_sluiten As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_leren As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_starten As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_oefening_starten_ribon_leren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_pauzeren As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_oefening_pauzeren_ribon_leren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_oefening_hervatten_ribon_leren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_stoppen As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_oefening_stoppen_ribon_leren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_extras_oefeningen As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Tab_modus As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents RBNCheckbox_kindermodus As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents RGroup_kindvriendelijke_modus_stem As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    ''' <summary>
+    ''' These ten voice buttons match the ten update rows on the updates page. Adding or
+    ''' removing a voice means changing both sets and every array sized by the voice count.
+    ''' </summary>
+    Friend WithEvents RB_stem_1 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_2 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_3 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_4 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_5 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_6 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_7 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_8 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_9 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents RB_stem_10 As Microsoft.Windows.Controls.Ribbon.RibbonRadioButton
+    Friend WithEvents lbl_kindvriendelijke_modus_nog_niet_geinstalleerd As System.Windows.Controls.Label
+    Friend WithEvents Rbngroup_downloaden_kindvriendelijke_versie As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_downloaden_kindvriendelijke_modus As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Rbngroup_controleren_stemmen As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_controleren_stemmen_kindvriendelijke_modus As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_voorlezen As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents RCheckbox_vraag As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents RCheckbox_antwoord As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents Lbl_terinfo_voorlezen As System.Windows.Controls.Label
+    Friend WithEvents RBtn_alsstandaard_voorlezen As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_afdrukken As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents tab_beeld As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_thema As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    ''' <summary>
+    ''' A RibbonComboBox holds its choices in the RibbonGallery inside it. The selection is read
+    ''' from the gallery's SelectedItem or SelectedValue, not from the combo box.
+    ''' </summary>
+    Friend WithEvents Cmb_thema As Microsoft.Windows.Controls.Ribbon.RibbonComboBox
+    Friend WithEvents RibbonGAllery_Thema As Microsoft.Windows.Controls.Ribbon.RibbonGallery
+    Friend WithEvents Ribbon_GAllery_thema_aantal As Microsoft.Windows.Controls.Ribbon.RibbonGalleryCategory
+    Friend WithEvents RbnGalIt_thema_standaard As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_geel As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_blauw As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_turkoois As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_groen As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_rood As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_paars As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_Regenboog As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents RbnGalIt_thema_Zwart As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+    Friend WithEvents CHoxWillkeurigThema As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents Rbngroup_animaties As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents CBox_animatie As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents Rbngroup_lettertype As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents RBtnstandaard_lettertype As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    ''' <summary>
+    ''' Value is a Double and can stop between whole numbers unless IsSnapToTickEnabled is set.
+    ''' </summary>
+    Friend WithEvents SliderLettertype As System.Windows.Controls.Slider
+    Friend WithEvents Lbl_grote_lettertype As System.Windows.Controls.Label
+    Friend WithEvents Lbl_samengevat_lettertype As System.Windows.Controls.Label
+    Friend WithEvents tab_help As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_updates As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_updates As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents CB_automatisch_downloaden As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents Rbngroup_feedback As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Btn_feedback As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Btn_antwoord_feedback As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents Tabgroup_taal As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents Cmb_taal As Microsoft.Windows.Controls.Ribbon.RibbonComboBox
+    Friend WithEvents RibbonGAllery_taal As Microsoft.Windows.Controls.Ribbon.RibbonGallery
+    Friend WithEvents Ribbon_GAllery_taal_aantal As Microsoft.Windows.Controls.Ribbon.RibbonGalleryCategory
+    Friend WithEvents Btn_taal_bewerken As System.Windows.Controls.Button
+    Friend WithEvents Rbngroup_overige As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents RBtn_Registreren As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents RBtn_over_Examorgana As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents tab_converteren As Microsoft.Windows.Controls.Ribbon.RibbonTab
+    Friend WithEvents Rbngroup_instellingen_converteren As Microsoft.Windows.Controls.Ribbon.RibbonGroup
+    Friend WithEvents RCBox_converteren_vervangen As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
+    Friend WithEvents inhoud As System.Windows.Controls.Grid
+    Friend WithEvents Pagina_lijsten_maken As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_tabel As System.Windows.Controls.TextBlock
+    Friend WithEvents Lbl_zoeken_lijst_maken As System.Windows.Controls.Label
+    ''' <summary>
+    ''' DoWork of bgw_zoeken_lijsten_maken cannot read this TextBox, so the text to search on
+    ''' has to be handed over in zoeken_bgw_txt_zoeken_lijst_maken. Typing again while a search
+    ''' is still running must not call RunWorkerAsync while IsBusy is True, or it throws.
+    ''' </summary>
+    Friend WithEvents Txt_zoeken_lijst_maken As System.Windows.Controls.TextBox
+    Friend WithEvents flowdocument_zoeken_lijsten_maken As System.Windows.Documents.FlowDocument
+    ''' <summary>
+    ''' Despite its name, this is a DataGrid. An edit in progress is not written to the bound
+    ''' item until the cell or row is committed, so read the items only after CommitEdit or
+    ''' after the edit ends.
+    ''' </summary>
+    Friend WithEvents Listview_lijsten As System.Windows.Controls.DataGrid
+    Friend WithEvents GridViewColumn_Gebruiken As System.Windows.Controls.DataGridTemplateColumn
+    Friend WithEvents DataGridCheckBoxColumn_gebruiken_lijst_maken As System.Windows.Controls.DataGridCheckBoxColumn
+    Friend WithEvents GridViewColumn_Vraag As System.Windows.Controls.DataGridTextColumn
+    Friend WithEvents txt_vraag_lijst_maken As System.Windows.Controls.TextBox
+    Friend WithEvents GridViewColumn_Antwoord As System.Windows.Controls.DataGridTextColumn
+    Friend WithEvents txt_antwoord_lijst_maken As System.Windows.Controls.TextBox
+    Friend WithEvents GridViewColumn_Hint As System.Windows.Controls.DataGridTextColumn
+    Friend WithEvents GridViewColumn_Schrijffouten As System.Windows.Controls.DataGridTemplateColumn
+    Friend WithEvents lbl_info_sterretje_lijst_maken As System.Windows.Controls.Label
+    Friend WithEvents Pagina_opstarten As System.Windows.Controls.Grid
+    Friend WithEvents image_laden As System.Windows.Controls.Image
+    Friend WithEvents Txt_welkom_opstartscherm As System.Windows.Controls.TextBlock
+    Friend WithEvents Txt_wat_wilt_u_doen_opstartscherm As System.Windows.Controls.TextBlock
+    Friend WithEvents btn_lijst_maken_opstartscherm As System.Windows.Controls.Button
+    Friend WithEvents btn_lijst_herstellen_opstartscherm As System.Windows.Controls.Button
+    Friend WithEvents btn_lijst_openen_opstartscherm As System.Windows.Controls.Button
+    Friend WithEvents btn_controleren_op_updates_opstartscherm As System.Windows.Controls.Button
+    Friend WithEvents Btn_nieuws_weergeven As System.Windows.Controls.Button
+    Friend WithEvents btn_help_opstartscherm As System.Windows.Controls.Button
+    Friend WithEvents Inhoud_oefenignen As System.Windows.Controls.Grid
+    Friend WithEvents Pagina_leren_invullen As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_titel_oef_invul As System.Windows.Controls.TextBlock
+    Friend WithEvents stpnl_oefeningen_invul As System.Windows.Controls.StackPanel
+    Friend WithEvents lbl_inhoud_vraag_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_vrg_oef_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_inhoud_Invullen_invul As System.Windows.Controls.Label
+    Friend WithEvents txt_ant_oef_invul As System.Windows.Controls.TextBox
+    Friend WithEvents Scrl_hint_invul As System.Windows.Controls.ScrollViewer
+    Friend WithEvents lbl_hint_invul As System.Windows.Controls.Label
+    Friend WithEvents stpnl_knoppen_oef_invul As System.Windows.Controls.StackPanel
+    Friend WithEvents btn_controleren_invul As System.Windows.Controls.Button
+    Friend WithEvents btn_hint_invul As System.Windows.Controls.Button
+    Friend WithEvents btn_iwht_invul As System.Windows.Controls.Button
+    Friend WithEvents lb_al_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_nog_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_goed_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_fout_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_invul As System.Windows.Controls.Label
+    Friend WithEvents Grid_juist_invul As System.Windows.Controls.Grid
+    Friend WithEvents Scrl_juist_invul As System.Windows.Controls.ScrollViewer
+    Friend WithEvents Grid_juist_fout_vul_in_invul As System.Windows.Controls.Grid
+    Friend WithEvents lbl_juist_fout_vul_in_invul As System.Windows.Controls.Label
+    Friend WithEvents Grid_fout_invul As System.Windows.Controls.Grid
+    Friend WithEvents lbl_fout_ingevoerde_invul As System.Windows.Controls.Label
+    Friend WithEvents lbl_fout_juiste_invul As System.Windows.Controls.Label
+    Friend WithEvents Pagina_leren_training As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_titel_oef_training As System.Windows.Controls.TextBlock
+    Friend WithEvents stpnl_oefeningen_training As System.Windows.Controls.StackPanel
+    Friend WithEvents lbl_inhoud_vraag_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_vrg_oef_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_inhoud_antwoord_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_ant_oef_training As System.Windows.Controls.Label
+    Friend WithEvents Scrl_hint_training As System.Windows.Controls.ScrollViewer
+    Friend WithEvents lbl_hint_training As System.Windows.Controls.Label
+    Friend WithEvents stpnl_knoppen_oef_training As System.Windows.Controls.StackPanel
+    Friend WithEvents stpnl_knoppen_juist_fout_training As System.Windows.Controls.StackPanel
+    Friend WithEvents btn_juist_training As System.Windows.Controls.Button
+    Friend WithEvents btn_fout_training As System.Windows.Controls.Button
+    Friend WithEvents stpnl_knop_controleren_training As System.Windows.Controls.StackPanel
+    Friend WithEvents btn_controleren_training As System.Windows.Controls.Button
+    Friend WithEvents btn_hint_training As System.Windows.Controls.Button
+    Friend WithEvents btn_iwht_training As System.Windows.Controls.Button
+    Friend WithEvents lbl_al_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_nog_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_goed_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_fout_training As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_training As System.Windows.Controls.Label
+    Friend WithEvents Grid_juist_training As System.Windows.Controls.Grid
+    Friend WithEvents Scrl_juist_training As System.Windows.Controls.ScrollViewer
+    Friend WithEvents Grid_info_training As System.Windows.Controls.Grid
+    Friend WithEvents lbl_info_training As System.Windows.Controls.Label
+    Friend WithEvents Pagina_leren_meerkeuze As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_titel_oef_meerkeuze As System.Windows.Controls.TextBlock
+    Friend WithEvents stpnl_oefeningen_meerkeuze As System.Windows.Controls.StackPanel
+    Friend WithEvents lbl_inhoud_vraag_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_vrg_oef_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_inhoud_antwoord_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents Rbtn_keuze1_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze2_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze3_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze4_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze5_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze6_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze7_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze8_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents Rbtn_keuze9_oef_meerkeuze As System.Windows.Controls.RadioButton
+    Friend WithEvents stpnl_knoppen_oef_meerkeuze As System.Windows.Controls.StackPanel
+    Friend WithEvents btn_hint_meerkeuze As System.Windows.Controls.Button
+    Friend WithEvents btn_ik_weet_het_niet_meerkeuze As System.Windows.Controls.Button
+    Friend WithEvents lb_al_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_nog_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_goed_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_fout_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents Grid_juist_meerkeuze As System.Windows.Controls.Grid
+    Friend WithEvents Scrl_juist_meerkeuze As System.Windows.Controls.ScrollViewer
+    Friend WithEvents Grid_juist_fout_vul_in_meerkeuze As System.Windows.Controls.Grid
+    Friend WithEvents lbl_juist_fout_vul_in_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents Grid_fout_meerkeuze As System.Windows.Controls.Grid
+    Friend WithEvents lbl_fout_ingevoerde_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents lbl_fout_juiste_meerkeuze As System.Windows.Controls.Label
+    Friend WithEvents Pagina_Resultaten As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_resultaat As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_subtitel_resultaat As System.Windows.Controls.Label
+    Friend WithEvents lbl_info_oef_resultaat As System.Windows.Controls.Label
+    Friend WithEvents lbl_punten_resultaat As System.Windows.Controls.Label
+    Friend WithEvents lbl_fouten_resultaat As System.Windows.Controls.Label
+    Friend WithEvents lbl_alle_fouten_resultaat As System.Windows.Controls.Label
+    Friend WithEvents Btn_alle_fouten_opslaan_resultaat As System.Windows.Controls.Button
+    Friend WithEvents Listview_alle_fouten_resultaat As System.Windows.Controls.ListView
+    Friend WithEvents Cbox_aantal_fouten_resultaat As System.Windows.Controls.ComboBox
+    Friend WithEvents lbl_bepaalde_fouten_resultaat As System.Windows.Controls.Label
+    Friend WithEvents Btn_bepaalde_fouten_opslaan_resultaat As System.Windows.Controls.Button
+    Friend WithEvents Listview_bepaalde_fouten_resultaat As System.Windows.Controls.ListView
+    Friend WithEvents Pagina_procenten As System.Windows.Controls.Grid
+    ''' <summary>
+    ''' Value is clamped between Minimum and Maximum, which default to 0 and 100. A percentage
+    ''' such as 37.5 shows directly, while a raw count above 100 just shows a full bar.
+    ''' </summary>
+    Friend WithEvents PB_percentage As System.Windows.Controls.ProgressBar
+    Friend WithEvents Lbl_Persentage_oefeningen As System.Windows.Controls.Label
+    Friend WithEvents lbl_tijd_oefeningen As System.Windows.Controls.Label
+    Friend WithEvents Pagina_oefeningen_starten As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_oef_starten As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_kies_een_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents lbl_eenvoudig_oef_starten As System.Windows.Controls.Label
+    ''' <summary>
+    ''' A TextBlock has no Click event, so this start choice has to react through mouse events
+    ''' such as MouseLeftButtonUp. By default it is not focusable, so the keyboard cannot
+    ''' activate it.
+    ''' </summary>
+    Friend WithEvents Btn_Meerkeuze_oefening_starten As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_gemiddeld_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Btn_training_oefening_starten As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_moeilijk_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Btn_invullen_oefening_starten As System.Windows.Controls.TextBlock
+    Friend WithEvents Btn_start_oefeningen_starten As System.Windows.Controls.Button
+    Friend WithEvents lbl_instellingen_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Expander_algemeen_oefening_starten As System.Windows.Controls.Expander
+    Friend WithEvents lbl_richting_oef_starten As System.Windows.Controls.Label
+    ''' <summary>
+    ''' Despite the Listbox name, this is a ComboBox. SelectedIndex is -1 while nothing is
+    ''' chosen, so code reading it as an index needs a selection first.
+    ''' </summary>
+    Friend WithEvents Listbox_Richting_oefening_starten As System.Windows.Controls.ComboBox
+    Friend WithEvents lbl_manier_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Listbox_manier_oefening_starten As System.Windows.Controls.ComboBox
+    Friend WithEvents lbl_wat_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Listbox_wat_opvragen_oefening_starten As System.Windows.Controls.ComboBox
+    Friend WithEvents Expander_aantalsteekproeven As System.Windows.Controls.Expander
+    Friend WithEvents lbl_aantal_oef_starten As System.Windows.Controls.Label
+    ''' <summary>
+    ''' This is free text. Converting it to an Integer such as oef_nu_steekproef fails on empty
+    ''' or non-numeric input unless checked first; Integer.TryParse returns False for "" and for
+    ''' "12a".
+    ''' </summary>
+    Friend WithEvents Txt_aantal_steekproef_oefening_starten As System.Windows.Controls.TextBox
+    ''' <summary>
+    ''' IsChecked is Nullable(Of Boolean). Test it with IsChecked = True or GetValueOrDefault,
+    ''' since a three-state check box can hold Nothing.
+    ''' </summary>
+    Friend WithEvents Chbox_fouten_herhalen_oefening_starten As System.Windows.Controls.CheckBox
+    Friend WithEvents Expander_Training_oefening_starten As System.Windows.Controls.Expander
+    Friend WithEvents lbl_geen_extra_in_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Expander_Meerkeuze_oefening_starten As System.Windows.Controls.Expander
+    Friend WithEvents lbl_aantal_keuzes_oef_starten As System.Windows.Controls.Label
+    Friend WithEvents Combobox_keuzes_meerkeuze_oefening_starten As System.Windows.Controls.ComboBox
+    Friend WithEvents Expander_invullen_oefening_starten As System.Windows.Controls.Expander
+    Friend WithEvents Chbox_spelfouten_herhalen_oefening_starten As System.Windows.Controls.CheckBox
+    Friend WithEvents Btn_standaard_instellen_instelligen_oef As System.Windows.Controls.Button
+    Friend WithEvents Pagina_updates As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_pagina_updates As System.Windows.Controls.TextBlock
+    Friend WithEvents btn_controleren As System.Windows.Controls.Button
+    Friend WithEvents lbl_bondig_Update_examorgana As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_examorgana_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_examorgana As System.Windows.Controls.Label
+    Friend WithEvents lbl_recenste_versie_examorgana_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_examorgana As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_examorgana As System.Windows.Controls.Label
+    Friend WithEvents btn_download_examorgana As System.Windows.Controls.Button
+    ''' <summary>
+    ''' A worker can move this bar only through ReportProgress, which requires
+    ''' WorkerReportsProgress to be True. ProgressChanged then runs on the UI thread.
+    ''' </summary>
+    Friend WithEvents prgbar_installeren_examorgana As System.Windows.Controls.ProgressBar
+    Friend WithEvents lbl_bondig_update_uitbreidingen As System.Windows.Controls.Label
+    Friend WithEvents Grid_updates_stem_1 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_1 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_1_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_1 As System.Windows.Controls.Label
+    Friend WithEvents lbl_recentste_versie_stem_1_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_1 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_1 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_1 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_2 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_2 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_2_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_2 As System.Windows.Controls.Label
+    Friend WithEvents lbl_recentste_versie_stem_2_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_2 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_2 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_2 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_3 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_3 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_3_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_3 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_3 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_3 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_3 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_4 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_4 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_4_pagina_updates As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_4 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_4 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_4 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_4 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_5 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_5 As System.Windows.Controls.Label
+    ''' <summary>
+    ''' From voice 5 on, no caption labels ending in _pagina_updates exist, and voices 3 and 4
+    ''' already lack the newest-version caption. A loop over all ten voices must not expect
+    ''' them.
+    ''' </summary>
+    Friend WithEvents lbl_huidige_versie_stem_5 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_5 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_5 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_5 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_6 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_6 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_6 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_6 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_6 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_6 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_7 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_7 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_7 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_7 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_7 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_7 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_8 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_8 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_8 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_8 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_8 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_8 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_9 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_9 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_9 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_9 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_9 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_9 As System.Windows.Controls.Button
+    Friend WithEvents Grid_updates_stem_10 As System.Windows.Controls.Grid
+    Friend WithEvents lbl_updates_stem_10 As System.Windows.Controls.Label
+    Friend WithEvents lbl_huidige_versie_stem_10 As System.Windows.Controls.Label
+    Friend WithEvents lbl_nieuwste_versie_stem_10 As System.Windows.Controls.Label
+    Friend WithEvents lbl_status_download_stem_10 As System.Windows.Controls.Label
+    Friend WithEvents btn_download_stem_10 As System.Windows.Controls.Button
+    Friend WithEvents prgbar_installeren_uitbreidingen As System.Windows.Controls.ProgressBar
+    Friend WithEvents Pagina_feedback As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_titel_feedback As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_naam_en_voornaam_feedback As System.Windows.Controls.Label
+    ''' <summary>
+    ''' Declared as a Label, so the user cannot type into it. Its Content is Object and needs
+    ''' converting before it is used as text.
+    ''' </summary>
+    Friend WithEvents txt_naam_feedback As System.Windows.Controls.Label
+    Friend WithEvents lbl_e_mail_feedback As System.Windows.Controls.Label
+    Friend WithEvents txt_Email_feedback As System.Windows.Controls.Label
+    Friend WithEvents lbl_opmerking_feedback As System.Windows.Controls.Label
+    Friend WithEvents txt_Opmerking_feedback As System.Windows.Controls.TextBox
+    Friend WithEvents btn_verzenden_feedback As System.Windows.Controls.Button
+    Friend WithEvents Grid_feedback_antwoord As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_antwoord_op_uw_feedback As System.Windows.Controls.Label
+    ''' <summary>
+    ''' The WPF WebBrowser hosts a native window. It always draws on top of WPF content in its
+    ''' area and ignores opacity, clipping and render transforms, so nothing can be layered over
+    ''' it.
+    ''' </summary>
+    Friend WithEvents Webbrowser_feedback_antwoord As System.Windows.Controls.WebBrowser
+    Friend WithEvents lbl_waarschuwing_antwoord_feedback As System.Windows.Controls.Label
+    Friend WithEvents Btn_save_feedback As System.Windows.Controls.Button
+    Friend WithEvents Pagina_converter As System.Windows.Controls.Grid
+    Friend WithEvents Lbl_converter As System.Windows.Controls.TextBlock
+    Friend WithEvents Btn_Verwijderen_converter As System.Windows.Controls.Button
+    Friend WithEvents Btn_nieuw_bestand_converter As System.Windows.Controls.Button
+    Friend WithEvents Listview_converteren As System.Windows.Controls.DataGrid
+    Friend WithEvents Btn_converter_converteren As System.Windows.Controls.Button
+    Friend WithEvents Pagina_over_examorgana As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_over_examorgana As System.Windows.Controls.TextBlock
+    Friend WithEvents flowdocument_about_examorgana As System.Windows.Documents.FlowDocument
+    Friend WithEvents lbl_hyperlink_website_over_examorgana As System.Windows.Controls.TextBlock
+    Friend WithEvents Pagina_registratie As System.Windows.Controls.Grid
+    Friend WithEvents lbl_titel_registrie As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_welkom_regisstrie As System.Windows.Controls.Label
+    Friend WithEvents lbl_welkom_regisstrie_content As System.Windows.Controls.TextBlock
+    Friend WithEvents lbl_naam_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_naam_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_email_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_email_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_leeftijd_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_leeftijd_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_examorgana_versie_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_examorgana_versie_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_naam_computer_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_computer_naam_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_besturingssysteem_registratie As System.Windows.Controls.Label
+    Friend WithEvents txt_besturingssysteem_registratie As System.Windows.Controls.TextBox
+    Friend WithEvents lbl_info_ster_registratie As System.Windows.Controls.Label
+    Friend WithEvents txtblock_info_ster_klik_hier As System.Windows.Controls.TextBlock
+    Friend WithEvents Btn_registreren_registreren As System.Windows.Controls.Button
+    Friend WithEvents lbl_status_registratie As System.Windows.Controls.Label
+    Friend WithEvents Statusbar As System.Windows.Controls.Primitives.StatusBar
+    Friend WithEvents Btn_statusbar_home As System.Windows.Controls.Primitives.StatusBarItem
+    Friend WithEvents Txtblock_homepagina_weergeven As System.Windows.Controls.TextBlock
+    Friend WithEvents Lbl_bestanden As System.Windows.Controls.Label
+    Friend WithEvents lbl_status As System.Windows.Controls.Label
+    Friend WithEvents lbl_prog_actief As System.Windows.Controls.Label
+    ''' <summary>
+    ''' Play, Pause and Stop called from code take effect only when LoadedBehavior is Manual.
+    ''' With the default, Play, the media starts by itself when loaded.
+    ''' </summary>
+    Friend WithEvents ME_kindvriendelijke_versie As System.Windows.Controls.MediaElement
+#End Region
+
+End Class
