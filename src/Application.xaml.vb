@@ -5,6 +5,7 @@ Partial Public Class Application
 
     Public naam_programma_titel As String = "Exa 13: "
     Public huidige_versie As String = "4.00, build 8"
+    Public ReadOnly Property Info As New ApplicationServices.AssemblyInfo(Reflection.Assembly.GetExecutingAssembly())
 
     Dim venster_1 As Boolean = True
     Public tijd_opstart = TimeOfDay

@@ -24,5 +24,4 @@ Imports System.Windows.Media.Effects 'Voor Image-effecten
 Partial Public Class MainWindow
     Inherits RibbonWindow
 
-    Private _contentLoaded As Boolean
 End Class

@@ -222,7 +222,7 @@ Partial Public Class MainWindow
         ' seconds.
         Timer_oefeningen.Interval = TimeSpan.FromMilliseconds(1000)
         AddHandler Timer_oefeningen.Tick, AddressOf Me.timer_oefeningen_tick
-        Grid_recentelijsten.AddHandler(Control.MouseDoubleClickEvent, New RoutedEventHandler(AddressOf Me.Grid_recentelijsten_Double_click))
+        Grid_recentelijsten.AddHandler(Control.MouseDoubleClickEvent, New Input.MouseButtonEventHandler(AddressOf Me.MouseDoubleClick_recente_lijsten))
         recente_lijsten_weergeven()
 
         Dim splitsen() As String

@@ -261,7 +261,7 @@ Partial Public Class MainWindow
         End Try
     End Sub
     Public Sub bgw_status_recetten_Dowork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw_status_recetten.DoWork
-        Threading.Thread.Sleep(tijd_recetten_status)
+        System.Threading.Thread.Sleep(tijd_recetten_status)
     End Sub
     ''' <summary>
     ''' After the wait the status returns to its default text in black.

@@ -1,7 +1,6 @@
 Imports System.ComponentModel
 Imports System.Windows.Threading
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class MainWindow
     Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
 
@@ -161,7 +160,6 @@ Partial Public Class MainWindow
     Friend WithEvents Ribbon_plaats As System.Windows.Controls.RowDefinition
     Friend WithEvents Inhoud_plaats As System.Windows.Controls.RowDefinition
     Friend WithEvents Statusbalk_plaats As System.Windows.Controls.RowDefinition
-    Friend WithEvents Ribbon As Microsoft.Windows.Controls.Ribbon.Ribbon
     Friend WithEvents Btn_Qact_home As Microsoft.Windows.Controls.Ribbon.RibbonButton
     Friend WithEvents Btn_QACT_openen As Microsoft.Windows.Controls.Ribbon.RibbonButton
     Friend WithEvents Btn_QACT_opslaan As Microsoft.Windows.Controls.Ribbon.RibbonButton
@@ -275,67 +273,8 @@ Partial Public Class MainWindow
     Friend WithEvents SliderLettertype As System.Windows.Controls.Slider
     Friend WithEvents Lbl_grote_lettertype As System.Windows.Controls.Label
     Friend WithEvents Lbl_samengevat_lettertype As System.Windows.Controls.Label
-    Friend WithEvents tab_help As Microsoft.Windows.Controls.Ribbon.RibbonTab
-    Friend WithEvents Rbngroup_updates As Microsoft.Windows.Controls.Ribbon.RibbonGroup
-    Friend WithEvents Btn_updates As Microsoft.Windows.Controls.Ribbon.RibbonButton
-    Friend WithEvents CB_automatisch_downloaden As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
-    Friend WithEvents Rbngroup_feedback As Microsoft.Windows.Controls.Ribbon.RibbonGroup
-    Friend WithEvents Btn_feedback As Microsoft.Windows.Controls.Ribbon.RibbonButton
-    Friend WithEvents Btn_antwoord_feedback As Microsoft.Windows.Controls.Ribbon.RibbonButton
-    Friend WithEvents Tabgroup_taal As Microsoft.Windows.Controls.Ribbon.RibbonGroup
-    Friend WithEvents Cmb_taal As Microsoft.Windows.Controls.Ribbon.RibbonComboBox
-    Friend WithEvents RibbonGAllery_taal As Microsoft.Windows.Controls.Ribbon.RibbonGallery
-    Friend WithEvents Ribbon_GAllery_taal_aantal As Microsoft.Windows.Controls.Ribbon.RibbonGalleryCategory
-    Friend WithEvents Btn_taal_bewerken As System.Windows.Controls.Button
-    Friend WithEvents Rbngroup_overige As Microsoft.Windows.Controls.Ribbon.RibbonGroup
-    Friend WithEvents RBtn_Registreren As Microsoft.Windows.Controls.Ribbon.RibbonButton
-    Friend WithEvents RBtn_over_Examorgana As Microsoft.Windows.Controls.Ribbon.RibbonButton
-    Friend WithEvents tab_converteren As Microsoft.Windows.Controls.Ribbon.RibbonTab
-    Friend WithEvents Rbngroup_instellingen_converteren As Microsoft.Windows.Controls.Ribbon.RibbonGroup
-    Friend WithEvents RCBox_converteren_vervangen As Microsoft.Windows.Controls.Ribbon.RibbonCheckBox
-    Friend WithEvents inhoud As System.Windows.Controls.Grid
-    Friend WithEvents Pagina_lijsten_maken As System.Windows.Controls.Grid
-    Friend WithEvents lbl_titel_tabel As System.Windows.Controls.TextBlock
-    Friend WithEvents Lbl_zoeken_lijst_maken As System.Windows.Controls.Label
-    ''' <summary>
-    ''' DoWork of bgw_zoeken_lijsten_maken cannot read this TextBox, so the text to search on
-    ''' has to be handed over in zoeken_bgw_txt_zoeken_lijst_maken. Typing again while a search
-    ''' is still running must not call RunWorkerAsync while IsBusy is True, or it throws.
-    ''' </summary>
-    Friend WithEvents Txt_zoeken_lijst_maken As System.Windows.Controls.TextBox
-    Friend WithEvents flowdocument_zoeken_lijsten_maken As System.Windows.Documents.FlowDocument
-    ''' <summary>
-    ''' Despite its name, this is a DataGrid. An edit in progress is not written to the bound
-    ''' item until the cell or row is committed, so read the items only after CommitEdit or
-    ''' after the edit ends.
-    ''' </summary>
-    Friend WithEvents Listview_lijsten As System.Windows.Controls.DataGrid
-    Friend WithEvents GridViewColumn_Gebruiken As System.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents DataGridCheckBoxColumn_gebruiken_lijst_maken As System.Windows.Controls.DataGridCheckBoxColumn
-    Friend WithEvents GridViewColumn_Vraag As System.Windows.Controls.DataGridTextColumn
     Friend WithEvents txt_vraag_lijst_maken As System.Windows.Controls.TextBox
-    Friend WithEvents GridViewColumn_Antwoord As System.Windows.Controls.DataGridTextColumn
     Friend WithEvents txt_antwoord_lijst_maken As System.Windows.Controls.TextBox
-    Friend WithEvents GridViewColumn_Hint As System.Windows.Controls.DataGridTextColumn
-    Friend WithEvents GridViewColumn_Schrijffouten As System.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents lbl_info_sterretje_lijst_maken As System.Windows.Controls.Label
-    Friend WithEvents Pagina_opstarten As System.Windows.Controls.Grid
-    Friend WithEvents image_laden As System.Windows.Controls.Image
-    Friend WithEvents Txt_welkom_opstartscherm As System.Windows.Controls.TextBlock
-    Friend WithEvents Txt_wat_wilt_u_doen_opstartscherm As System.Windows.Controls.TextBlock
-    Friend WithEvents btn_lijst_maken_opstartscherm As System.Windows.Controls.Button
-    Friend WithEvents btn_lijst_herstellen_opstartscherm As System.Windows.Controls.Button
-    Friend WithEvents btn_lijst_openen_opstartscherm As System.Windows.Controls.Button
-    Friend WithEvents btn_controleren_op_updates_opstartscherm As System.Windows.Controls.Button
-    Friend WithEvents Btn_nieuws_weergeven As System.Windows.Controls.Button
-    Friend WithEvents btn_help_opstartscherm As System.Windows.Controls.Button
-    Friend WithEvents Inhoud_oefenignen As System.Windows.Controls.Grid
-    Friend WithEvents Pagina_leren_invullen As System.Windows.Controls.Grid
-    Friend WithEvents Lbl_titel_oef_invul As System.Windows.Controls.TextBlock
-    Friend WithEvents stpnl_oefeningen_invul As System.Windows.Controls.StackPanel
-    Friend WithEvents lbl_inhoud_vraag_invul As System.Windows.Controls.Label
-    Friend WithEvents lbl_vrg_oef_invul As System.Windows.Controls.Label
-    Friend WithEvents lbl_inhoud_Invullen_invul As System.Windows.Controls.Label
     Friend WithEvents txt_ant_oef_invul As System.Windows.Controls.TextBox
     Friend WithEvents Scrl_hint_invul As System.Windows.Controls.ScrollViewer
     Friend WithEvents lbl_hint_invul As System.Windows.Controls.Label
