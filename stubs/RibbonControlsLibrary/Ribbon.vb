@@ -44,4 +44,7 @@ Namespace Microsoft.Windows.Controls.Ribbon
     Public Class RibbonContextualTabGroup
         Inherits System.Windows.Controls.Ribbon.RibbonContextualTabGroup
     End Class
+    Public Class RibbonQuickAccessToolBar
+        Inherits System.Windows.Controls.Ribbon.RibbonQuickAccessToolBar
+    End Class
 End Namespace
