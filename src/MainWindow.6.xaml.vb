@@ -114,6 +114,35 @@ Partial Public Class MainWindow
                     ' cleared and the status text is set there even though nothing was written.
                     Exit Sub
                 End If
+                For w = 0 To (Listviewmodel_lijsten.RijCollectie.Count - 1)
+                    If Listviewmodel_lijsten.RijCollectie.Item(w).Aantal_keer_fout > 5 Then
+                        Invoer_string += vbCrLf
+                        For i = 1 To 4 ' Voor elke vraag struct, vanaf nummer 1 volgt na elkaar: vraag, antwoord, hint, alle foutieve antwoorden, tijd voor vraag
+                            Select Case i - 1
+                                Case 0
+                                    Invoer_string &= Listviewmodel_lijsten.RijCollectie.Item(w).Vraag & "="
+                                Case 1
+                                    Invoer_string &= Listviewmodel_lijsten.RijCollectie.Item(w).Antwoord
+                                Case 2
+                                    If Not Listviewmodel_lijsten.RijCollectie.Item(w).Hint = "" Then
+                                        Invoer_string &= "*h*" & Listviewmodel_lijsten.RijCollectie.Item(w).Hint & "*h*"
+                                    End If
+                                Case 3
+                                    If Not Listviewmodel_lijsten.RijCollectie.Item(w).Collectie_A_antwoorden = "" Then
+                                        Invoer_string &= "*f*"
+                                        Dim fouten() As String = Split(Listviewmodel_lijsten.RijCollectie.Item(w).Collectie_A_antwoorden, vbCrLf)
+                                        For f = 0 To fouten.Length - 1
+                                            If Not f = fouten.Length - 1 Then
+                                                Invoer_string &= fouten(f) & ", "
+                                            Else
+                                                Invoer_string &= fouten(f) & "*f*"
+                                            End If
+                                        Next
+                                    End If
+                            End Select
+                        Next
+                    End If
+                Next
             Case Else '  "fouten X"  ' Lijst opslaan met rijen welke X maal fout zijn gemaakt
                 ' wat has the form "fouten X". For "fouten 2" the split gives "2" and CInt turns
                 ' it into 2.
