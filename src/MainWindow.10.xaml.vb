@@ -399,6 +399,8 @@ Partial Public Class MainWindow
     End Sub
 
     Public Sub kindvriendelijke_versie_zeggen(Optional juist As Boolean = True, Optional procenten As Integer = -1)
+        ' If no pack is loaded the exception is swallowed and nothing plays.
+        Try
 
         ' -1 means a reaction to a single answer. Any other value is treated as a score
         ' percentage.
@@ -446,6 +448,8 @@ Partial Public Class MainWindow
             End If
 
         End If
+        Catch ex As Exception
+        End Try
     End Sub
 #Region "Automatisch downloaden"
     Private Sub CB_automatisch_downloaden_Unchecked(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles CB_automatisch_downloaden.Unchecked

@@ -130,6 +130,7 @@ Partial Public Class MainWindow
                             My.Computer.FileSystem.WriteAllText(convertviewmodel.ConBestandCollectie.Item(i).Locatie_con + convertviewmodel.ConBestandCollectie.Item(i).Naam_con + "." + convertviewmodel.ConBestandCollectie.Item(i).Type_con, tekst, False, Encoding.Default)
 
                             If (convertviewmodel.ConBestandCollectie.Item(i).Vervangen = "1") Then My.Computer.FileSystem.DeleteFile(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam + "." + convertviewmodel.ConBestandCollectie.Item(i).Type)
+                            convertviewmodel.ConBestandCollectie.Item(i).Fouten = "Geslaagd!"
                             Try
                                 If convertviewmodel.ConBestandCollectie.Item(i).Vervangen Then My.Computer.FileSystem.DeleteFile(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam + "." + convertviewmodel.ConBestandCollectie.Item(i).Type)
                             Catch ex As Exception
@@ -300,7 +301,7 @@ Partial Public Class MainWindow
     End Sub
 #End Region
 #Region "Resultaatpagina"
-    Public Sub resultaatpagina_laden(ByVal welke_oefening As Integer, ByVal spellingscorrectie As String, ByVal fouten_herhalen As String, ByVal bijde_richting As String, ByVal op_volgorde As String, ByVal steekproef As String, ByVal aantal_keuzes As String, ByVal behaalde_punten As Integer, ByVal max_punten As Integer)
+    Public Sub resultaatpagina_laden(ByVal welke_oefening As Integer, ByVal spellingscorrectie As String, ByVal fouten_herhalen As String, ByVal bijde_richting As String, ByVal op_volgorde As String, ByVal steekproef As String, ByVal aantal_keuzes As String, ByVal behaalde_punten As Double, ByVal max_punten As Integer)
 
         lbl_subtitel_resultaat.Content = "U hebt alle oefeningen gemaakt en behaalde " + behaalde_punten.ToString + "/" + max_punten.ToString + "."
         lbl_punten_resultaat.Content = "Punten: " + behaalde_punten.ToString + "/" + max_punten.ToString

@@ -346,6 +346,8 @@ Partial Public Class MainWindow
                     '#End Region
                 Case 2
                     '#Region "Bij Meerkeuze"
+                    ' Distractors are drawn from the other rows, so fewer than four rows can't start.
+                    If Listviewmodel_lijsten.RijCollectie.Count < 4 Then MessageBox.Show("U kunt de oefeningen niet inoefenen als u minder dan/of 3 rijen hebt ingevuld!") : Exit Sub
                     oef_nu_aantal_keuzes = Combobox_keuzes_meerkeuze_oefening_starten.SelectedIndex + 3
                     ' There can be at most one choice fewer than the number of rows. With 6 rows
                     ' the maximum is 5, and the combobox is set to index 6 - 4 = 2, which is 5

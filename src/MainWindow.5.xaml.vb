@@ -114,11 +114,11 @@ Partial Public Class MainWindow
                         ElseIf InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 = False Then 'files zonder hint
                             Dim antwoord_file As String() = Split(item_opgedeeld(1), "*f*")
                             item_verwerking.Antwoord = antwoord_file(0)
-                            ' File names are separated by ", " and joined with vbCr. For example,
-                            ' "a.png, b.png" becomes "a.png" & vbCr & "b.png".
+                            ' File names are separated by ", " and joined with vbCrLf. For example,
+                            ' "a.png, b.png" becomes "a.png" & vbCrLf & "b.png".
                             Dim bestand_file As String() = Split(antwoord_file(1), ", ")
                             For antwoord_array = 0 To bestand_file.Length - 1
-                                If antwoord_array <> 0 Then item_verwerking.Collectie_A_antwoorden &= vbCr
+                                If antwoord_array <> 0 Then item_verwerking.Collectie_A_antwoorden &= vbCrLf
                                 item_verwerking.Collectie_A_antwoorden &= bestand_file(antwoord_array)
                             Next
                         ElseIf InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 = False And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 Then 'hints zonder file
@@ -136,7 +136,7 @@ Partial Public Class MainWindow
                             Dim eind_h As String() = Split(antwoord_file(2), "*f*")
                             Dim bestand_file As String() = Split(eind_h(1), ", ")
                             For antwoord_array = 0 To bestand_file.Length - 1
-                                If antwoord_array <> 0 Then item_verwerking.Collectie_A_antwoorden &= vbCr
+                                If antwoord_array <> 0 Then item_verwerking.Collectie_A_antwoorden &= vbCrLf
                                 item_verwerking.Collectie_A_antwoorden &= bestand_file(antwoord_array)
                             Next
                         Else
@@ -227,9 +227,9 @@ Partial Public Class MainWindow
                 Catch ex2 As Exception
                 End Try
             End If
-            ' After a failed load, rows 0 to 8 are cleared so that no partially read list stays
+            ' After a failed load, rows 0 to 2 are cleared so that no partially read list stays
             ' marked as open.
-            lijsten_recetten(0, 8)
+            lijsten_recetten(0, 2)
             Lbl_bestanden.Content = taal(219) & taal(222)
             Me.Title = My.Application.naam_programma_titel & taal(221)
         End Try

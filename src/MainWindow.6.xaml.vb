@@ -302,8 +302,8 @@ Partial Public Class MainWindow
 
     Private Sub Btn_lijst_aanpassen_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles Btn_lijst_aanpassen.Click
         welke_pagina_nu = 0
-        ' If (0,1) is "0", a new list is made first so the editor has something to show.
-        If Gegevens_geopende_lijsten(0, 1) = "0" Then ' Indien er geen lijsten zijn geopend
+        ' If (0,0) is "0", a new list is made first so the editor has something to show.
+        If Gegevens_geopende_lijsten(0, 0) = "0" Then ' Indien er geen lijsten zijn geopend
             Btn_nieuwe_lijst_Click(sender, e)
         End If
 
@@ -373,7 +373,7 @@ Partial Public Class MainWindow
 
     End Sub
     Public Sub bepalen_oef_meerkeuze()
-        Dim nummer_volgende As String = bepalen_nieuwe_oefening(welke_pagina_nu, gegevens_oef_actief(0, 0), oef_nu_richting, oef_nu_fouten_herhalen)
+        Dim nummer_volgende As String = bepalen_nieuwe_oefening(welke_pagina_nu, gegevens_oef_actief(0, 0), oef_nu_manier, oef_nu_fouten_herhalen)
         If nummer_volgende = "gedaan" Then ' de oefeningen zijn gedaan!
             ' When the number of questions reached equals the sample size, the sample message is
             ' shown instead of the all-done message.
@@ -521,9 +521,9 @@ Partial Public Class MainWindow
             Rbtn_keuze_oef_meerkeuze(i).IsEnabled = True
         Next
 
-        If Not oef_nu_steekproef = "9" Then
+        If Not oef_nu_aantal_keuzes = 9 Then
             ' Buttons from oef_nu_aantal_keuzes up to index 8 are collapsed, except when
-            ' oef_nu_steekproef is "9". The array holds at least nine buttons.
+            ' oef_nu_aantal_keuzes is 9. The array holds at least nine buttons.
             For i = oef_nu_aantal_keuzes To 8
                 Rbtn_keuze_oef_meerkeuze(i).Visibility = Windows.Visibility.Collapsed
             Next

@@ -260,7 +260,7 @@ Partial Public Class MainWindow
         btn_iwht_training.Visibility = Windows.Visibility.Visible
         btn_hint_training.Visibility = Windows.Visibility.Visible
         lbl_info_training.Content = "Los op!"
-        Dim Nieuwe_oef As String = bepalen_nieuwe_oefening(welke_pagina_nu, gegevens_oef_actief(0, 0), oef_nu_richting, oef_nu_fouten_herhalen)
+        Dim Nieuwe_oef As String = bepalen_nieuwe_oefening(welke_pagina_nu, gegevens_oef_actief(0, 0), oef_nu_manier, oef_nu_fouten_herhalen)
         If Nieuwe_oef = "gedaan" Then
             ' These are equal only when the sample size was reached; otherwise every item was
             ' done.

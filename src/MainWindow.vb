@@ -182,7 +182,7 @@ Partial Public Class MainWindow
 
         ' Returns "gedaan" when no question is left. Otherwise it returns the row index of the
         ' next question.
-        Dim welke_oef As String = Me.bepalen_nieuwe_oefening(Me.welke_pagina_nu, Me.gegevens_oef_actief(0, 0), Me.oef_nu_richting, Me.oef_nu_fouten_herhalen)
+        Dim welke_oef As String = Me.bepalen_nieuwe_oefening(Me.welke_pagina_nu, Me.gegevens_oef_actief(0, 0), Me.oef_nu_manier, Me.oef_nu_fouten_herhalen)
         Dim Vraag_Of_Antw As String
 
         If welke_oef = "gedaan" Then
@@ -477,7 +477,7 @@ Partial Public Class MainWindow
                 Me.lbl_hint_training.Content = hint
                 lbl_status.Content = "Hint: " & hint
                 Me.status_recetten(2000)
-                Me.btn_controleren.Focus()
+                Me.btn_controleren_training.Focus()
         End Select
     End Sub
 #End Region
