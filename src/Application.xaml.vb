@@ -161,9 +161,9 @@ Partial Public Class Application
             ' in slot 0; only the current slot is then filled.
             ReDim vensters_opstart(scherm_nu)
 
-            ' "nieuwelijst" asks for an empty list rather than naming a file; it is handled after
-            ' the window is shown.
-            If openen_bestand <> "nieuwelijst" Then vensters_opstart(scherm_nu) = openen_bestand
+            ' "nieuwelijst" asks for an empty list rather than naming a file; the window's
+            ' inlezen_bestand_nieuw_venster starts that list when it loads.
+            vensters_opstart(scherm_nu) = openen_bestand
             vensters_(scherm_nu).Visibility = Visibility.Visible
 
             If My.Settings.Animatie = True Then

@@ -234,8 +234,10 @@ Partial Public Class MainWindow
     Private Sub Ribbon_SelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles Ribbon.SelectionChanged
 
 
-        RCTab_extras_oefeningen.Visibility = Windows.Visibility.Collapsed
-        RCTab_afdrukken.Visibility = Windows.Visibility.Collapsed
+        ' A group is collapsed only when none of its tabs is the selected one: collapsing the
+        ' selected tab makes the Ribbon select its first tab again.
+        If Ribbon.SelectedIndex < 2 Or Ribbon.SelectedIndex > 4 Then RCTab_extras_oefeningen.Visibility = Windows.Visibility.Collapsed
+        If Ribbon.SelectedIndex <> 5 Then RCTab_afdrukken.Visibility = Windows.Visibility.Collapsed
         Select Case Ribbon.SelectedIndex
 
             Case 0
@@ -287,6 +289,7 @@ Partial Public Class MainWindow
     Public Sub inlezen_bestand_nieuw_venster()
         Dim afzonderlijke_mogelijkheden() As String
         If My.Application.vensters_opstart(My.Application.scherm_nu) = "" Then Exit Sub
+        If My.Application.vensters_opstart(My.Application.scherm_nu) = "nieuwelijst" Then Btn_nieuwe_lijst_Click(Me, Nothing) : Exit Sub
         afzonderlijke_mogelijkheden = Split(My.Application.vensters_opstart(My.Application.scherm_nu), "$$$")
         For i = 0 To afzonderlijke_mogelijkheden.Length - 1
             If My.Computer.FileSystem.FileExists(afzonderlijke_mogelijkheden(i)) Then
