@@ -157,9 +157,9 @@ Partial Public Class Application
                 vensters_declaren(0, vensters_.Length - 6, vensters_.Length - 1)
             End If
 
-            ' Without Preserve this empties every earlier entry, including the startup arguments
-            ' in slot 0; only the current slot is then filled.
-            ReDim vensters_opstart(scherm_nu)
+            ' Preserve keeps every earlier window's entry, including the startup arguments in
+            ' slot 0; only the current slot is then filled.
+            ReDim Preserve vensters_opstart(scherm_nu)
 
             ' "nieuwelijst" asks for an empty list rather than naming a file; the window's
             ' inlezen_bestand_nieuw_venster starts that list when it loads.

@@ -33,7 +33,7 @@ Public Class Listsviewmodel_woorden
         End Get
         Set(value As tekst)
             _geselecteerde_tekst = value
-            NotifyPropertyChanged("Geselecteerdetekst")
+            NotifyPropertyChanged("Geselecteerde_tekst")
         End Set
     End Property
     Private _vorige_count As Integer

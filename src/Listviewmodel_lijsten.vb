@@ -44,7 +44,7 @@ Public Class Listviewmodel_lijsten
         End Get
         Set(ByVal value As rij)
             Me._geselecteerde_rij = value
-            NotifyPropertyChanged("GeselecteerdeRij")
+            NotifyPropertyChanged("Geselecteerde_rij")
         End Set
     End Property
 

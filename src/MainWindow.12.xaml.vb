@@ -91,7 +91,7 @@ Partial Public Class MainWindow
                         If (convertviewmodel.ConBestandCollectie.Item(i).Vervangen = "1") Then My.Computer.FileSystem.DeleteFile(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam)
                         convertviewmodel.ConBestandCollectie.Item(i).Fouten = "Geslaagd!"
                         Try
-                            If convertviewmodel.ConBestandCollectie.Item(i).Vervangen Then My.Computer.FileSystem.DeleteFile(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam + "." + convertviewmodel.ConBestandCollectie.Item(i).Type)
+                            If convertviewmodel.ConBestandCollectie.Item(i).Vervangen Then My.Computer.FileSystem.DeleteFile(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam)
                         Catch ex As Exception
                             convertviewmodel.ConBestandCollectie.Item(i).Fouten += " Verwijderen bestand mislukt!"
                         End Try

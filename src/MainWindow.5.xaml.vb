@@ -62,10 +62,11 @@ Partial Public Class MainWindow
                     Else
                         kolomnamen = 0
                     End If
-                    Dim header_opgedeeld As String() = Split(lijst_opgedeeld(kolomnamen), "===")
+                    Dim header_opgedeeld As String() = Split(If(kolomnamen < lijst_opgedeeld.Length, lijst_opgedeeld(kolomnamen), ""), "===")
 
                     ' Only a line that "===" splits into exactly two parts counts as a header.
-                    ' Without one, the data starts at aantal_basis_regels, which is 0 or 1.
+                    ' Without one (or with only a title line), the default names are used and the
+                    ' data starts at aantal_basis_regels, which is 0 or 1.
                     If header_opgedeeld.Length = 2 Then ' er is een vraag en antwoordkolom, kolomnamen aanvullen
                         aantal_basis_regels = aantal_basis_regels + 1
                         ' Any of the three recognised forms of the question header is replaced by
@@ -108,11 +109,11 @@ Partial Public Class MainWindow
                         Dim item_opgedeeld As String() = Split(lijst_opgedeeld(item), "=")
                         item_verwerking.Vraag = item_opgedeeld(0)
 
-                        ' The markers are searched for without regard to case.
+                        ' The markers are searched for and split on without regard to case.
                         If InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 Then 'geen hints en geen files
                             item_verwerking.Antwoord = item_opgedeeld(1)
                         ElseIf InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 = False Then 'files zonder hint
-                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*f*")
+                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*f*", -1, CompareMethod.Text)
                             item_verwerking.Antwoord = antwoord_file(0)
                             ' File names are separated by ", " and joined with vbCrLf. For example,
                             ' "a.png, b.png" becomes "a.png" & vbCrLf & "b.png".
@@ -122,18 +123,18 @@ Partial Public Class MainWindow
                                 item_verwerking.Collectie_A_antwoorden &= bestand_file(antwoord_array)
                             Next
                         ElseIf InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 = False And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 Then 'hints zonder file
-                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*h*")
+                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*h*", -1, CompareMethod.Text)
                             item_verwerking.Antwoord = antwoord_file(0)
                             item_verwerking.Hint = antwoord_file(1)
                         ElseIf InStr(item_opgedeeld(1), "*h*", CompareMethod.Text) = 0 = False And InStr(item_opgedeeld(1), "*f*", CompareMethod.Text) = 0 = False Then 'hints met file
-                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*h*")
+                            Dim antwoord_file As String() = Split(item_opgedeeld(1), "*h*", -1, CompareMethod.Text)
                             item_verwerking.Antwoord = antwoord_file(0)
                             item_verwerking.Hint = antwoord_file(1)
                             ' With both markers, the hint must be closed by a second *h*, and the
                             ' file names are taken after *f* in the part that follows. For
                             ' example, "ans*h*tip*h**f*a.png, b.png" gives answer "ans", hint
                             ' "tip" and two files.
-                            Dim eind_h As String() = Split(antwoord_file(2), "*f*")
+                            Dim eind_h As String() = Split(antwoord_file(2), "*f*", -1, CompareMethod.Text)
                             Dim bestand_file As String() = Split(eind_h(1), ", ")
                             For antwoord_array = 0 To bestand_file.Length - 1
                                 If antwoord_array <> 0 Then item_verwerking.Collectie_A_antwoorden &= vbCrLf

@@ -30,9 +30,9 @@ Partial Public Class MainWindow
             Case "alles"
                 For w = 0 To (Listviewmodel_lijsten.RijCollectie.Count - 1)
                     If Listviewmodel_lijsten.RijCollectie.Item(w).Vraag = "" Or Listviewmodel_lijsten.RijCollectie.Item(w).Antwoord = "" Then ' een lege vraag en antwoord sluiten we uit
-                        ' The first row with an empty question or answer ends the export, so rows
-                        ' after it are not written.
-                        Exit For
+                        ' A row with an empty question or answer is skipped; the rows after it are
+                        ' still written.
+                        Continue For
                     End If
                     Invoer_string += vbCrLf
                     ' Each row is written as question=answer, then *h*hint*h* if there is a hint,
@@ -68,11 +68,11 @@ Partial Public Class MainWindow
             Case "fouten alles" ' Lijst opslaan met alle fouten en geannuleerde rijen
                 For w = 0 To (Listviewmodel_lijsten.RijCollectie.Count - 1)
                     ' Rows whose Gemaakte_fouten is exactly "1" are left out. Only an empty
-                    ' question ends this loop, so a row with only an empty answer is still
+                    ' question skips a row, so a row with only an empty answer is still
                     ' written.
                     If Not Listviewmodel_lijsten.RijCollectie.Item(w).Gemaakte_fouten = "1" Then ' een lege vraag en antwoord, enkaan 'geen fout'sluiten we uit
                         If Listviewmodel_lijsten.RijCollectie.Item(w).Vraag = "" Then
-                            Exit For
+                            Continue For
                         End If
                         Invoer_string += vbCrLf
                         For i = 1 To 4 ' Voor elke vraag struct, vanaf nummer 1 volgt na elkaar: vraag,,hint antwoord, alle foutieve antwoorden, tijd voor vraag
@@ -110,8 +110,9 @@ Partial Public Class MainWindow
                 Next
                 If Not is_meer_dan_5 Then
                     MessageBox.Show(taal(242, -1) & "5" & taal(243, -1), " ", MessageBoxButton.OK, MessageBoxImage.Exclamation)
-                    ' Leaving DoWork early still raises RunWorkerCompleted, so the rows are
-                    ' cleared and the status text is set there even though nothing was written.
+                    ' Leaving DoWork early still raises RunWorkerCompleted; Cancel tells it that
+                    ' nothing was written, so it keeps the rows.
+                    e.Cancel = True
                     Exit Sub
                 End If
                 For w = 0 To (Listviewmodel_lijsten.RijCollectie.Count - 1)
@@ -157,6 +158,7 @@ Partial Public Class MainWindow
                 Next
                 If Not is_X Then
                     MessageBox.Show(taal(242, -1) & fout & taal(243, -1), " ", MessageBoxButton.OK, MessageBoxImage.Exclamation)
+                    e.Cancel = True
                     Exit Sub
                 End If
                 For w = 0 To (Listviewmodel_lijsten.RijCollectie.Count - 1)
@@ -214,8 +216,10 @@ Partial Public Class MainWindow
         sw.Close()
     End Sub
     Private Sub bgw_lijsten_opslaan_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw_lijsten_opslaan.RunWorkerCompleted
-        ' This runs for every kind of save, including the early exits in DoWork. The open lists
-        ' and exercise data are reset and all rows are cleared.
+        ' A failed save, or an early exit in DoWork, keeps the rows and the open lists. After a
+        ' save the open lists and exercise data are reset and all rows are cleared.
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message, "Fout", MessageBoxButton.OK, MessageBoxImage.Exclamation)
+        If e.Error IsNot Nothing Or e.Cancelled Then lbl_titel_tabel.Text = taal(90, -1) : Exit Sub
         lijsten_recetten(0, 2)
         gegevens_oefeningen_recetten()
         Listviewmodel_lijsten.RijCollectie.Clear()

@@ -111,8 +111,7 @@ Partial Public Class MainWindow
         End If
         PB_percentage.Value = Math.Round(result, 2)
 
-        ' A value of exactly 50 matches neither case, so the colours and taskbar state keep
-        ' whatever the previous call set.
+        ' A value of exactly 50 counts with the upper half, so it shows yellow.
         Select Case PB_percentage.Value
             Case Is < 50
                 If PB_percentage.Value > 25 Then
@@ -132,7 +131,7 @@ Partial Public Class MainWindow
 
 
                 End Try
-            Case Is > 50
+            Case Is >= 50
                 If PB_percentage.Value > 75 Then
                     PB_percentage.Foreground = System.Windows.Media.Brushes.LimeGreen
                     PB_percentage.Background = System.Windows.Media.Brushes.LimeGreen
