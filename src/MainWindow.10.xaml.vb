@@ -179,12 +179,13 @@ Partial Public Class MainWindow
                             If My.Computer.FileSystem.FileExists(uitbreiding) Then
                                 Dim omgekeerd() As String = Split(uitbreiding, "\")
                                 Dim laatste_nummer As String = omgekeerd(omgekeerd.Length - 2)
-                                ' The pack number is the last character of the parent folder's
+                                ' The pack number is the number that ends the parent folder's
                                 ' name. For ...\Examorgana\X4\Hulpbestand.exauitbreiding,
-                                ' omgekeerd(Length - 2) is "X4", so "4" - 1 gives index 3. VB
-                                ' converts the character string to a number implicitly.
-                                gegevens_kindvriendelijke_versies(laatste_nummer(laatste_nummer.Length - 1).ToString - 1, 0) = "True"
-                                RBtn_keuze_stem_kindversie(laatste_nummer(laatste_nummer.Length - 1).ToString - 1).Visibility = Windows.Visibility.Visible
+                                ' omgekeerd(Length - 2) is "X4", so "4" - 1 gives index 3, and
+                                ' "Stem 10" gives index 9. VB converts the digits to a number
+                                ' implicitly.
+                                gegevens_kindvriendelijke_versies(System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value - 1, 0) = "True"
+                                RBtn_keuze_stem_kindversie(System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value - 1).Visibility = Windows.Visibility.Visible
                             Else
 
                             End If
@@ -238,8 +239,8 @@ Partial Public Class MainWindow
     Public Sub inlezen_kindvriendelijke_modus()
         For q = 0 To 9
             If gegevens_kindvriendelijke_versies(q, 1) = True Then
-                ' Stores the 1-based pack number as a string, so it can be compared with a folder
-                ' name character.
+                ' Stores the 1-based pack number as a string, so it can be compared with the number
+                ' that ends a folder name.
                 actieve_kindvriendelijke_versie(3, 1, 0) = q + 1
                 Exit For
             End If
@@ -255,9 +256,9 @@ Partial Public Class MainWindow
                 If My.Computer.FileSystem.FileExists(bestands_locatie) Then
                     Dim omgekeerd() As String = Split(bestands_locatie, "\")
                     Dim laatste_nummer As String = omgekeerd(omgekeerd.Length - 2)
-                    ' Matches a pack folder by its last character against the number stored in
-                    ' (3,1,0). The first folder that matches is the one loaded.
-                    If laatste_nummer(laatste_nummer.Length - 1).ToString = actieve_kindvriendelijke_versie(3, 1, 0) Then
+                    ' Matches a pack folder by the number that ends its name against the number
+                    ' stored in (3,1,0). The first folder that matches is the one loaded.
+                    If System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value = actieve_kindvriendelijke_versie(3, 1, 0) Then
                         bestands_locatie_toegankelijk = bestands_locatie
                         Exit For
                     End If

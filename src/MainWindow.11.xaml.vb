@@ -107,8 +107,8 @@ einde:
             Dim ftp As FtpWebRequest = DirectCast(WebRequest.Create(bestand_te_verwijderen), FtpWebRequest)
             ftp.Credentials = New NetworkCredential("FTP_USERNAME", get_that().ToString)
             ftp.Method = WebRequestMethods.Ftp.DeleteFile
-            ftp.GetResponse()
             Dim response As FtpWebResponse = DirectCast(ftp.GetResponse(), FtpWebResponse)
+            response.Close()
             Return "True"
         Catch ex As Exception
             Return "Fals"

@@ -317,9 +317,8 @@ Partial Public Class MainWindow
                     Catch ex As Exception
                     End Try
                 End If
-                ' AbsolutePath keeps %20 escapes, so they are turned back into spaces to form a
-                ' local path. No other escapes are decoded.
-                My.Computer.FileSystem.CopyFile(Replace(Webbrowser_feedback_antwoord.Source.AbsolutePath, "%20", " "), MsgResult)
+                ' LocalPath decodes every escape, so the source is the page's own local path.
+                My.Computer.FileSystem.CopyFile(Webbrowser_feedback_antwoord.Source.LocalPath, MsgResult)
 
                 Try
                     ' Opens the saved file with its default handler. A failure here does not count

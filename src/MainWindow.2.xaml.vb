@@ -91,11 +91,11 @@ Partial Public Class MainWindow
         ' equals its line number, and taal(nummer) depends on that.
         For Each taal_verzameling_verdeling As String In pak_verdeling
             Dim onderpakket As String() = Split(taal_verzameling_verdeling, "$$$")
-            Dim extra_taal_4, extra_taal_3, extra_taal_2, extra_taal_1, Engels, Duits, Frans, Nederlands As String
+            Dim extra_taal_4 As String = " ", extra_taal_3 As String = " ", extra_taal_2 As String = " ", extra_taal_1 As String = " ", Engels As String = " ", Duits As String = " ", Frans As String = " ", Nederlands As String = " "
             Try
                 Try
                     ' When a line has fewer columns, the missing indexes throw and are swallowed,
-                    ' and those variables keep whatever they held before.
+                    ' and those variables keep the lone space that marks a text as untranslated.
                     Nederlands = onderpakket(0)
                 Catch ex As Exception
                 End Try

@@ -259,7 +259,7 @@ Partial Public Class MainWindow
                         If My.Computer.FileSystem.FileExists(locatie_hulpbestand_uitbreiding) Then
                             Dim locatie_gesplitst() As String = Split(locatie_hulpbestand_uitbreiding, "\")
                             Dim locatie_zonder_naam As String = locatie_gesplitst(locatie_gesplitst.Length - 2)
-                            If locatie_zonder_naam(locatie_zonder_naam.Length - 1).ToString = i + 1 Then
+                            If System.Text.RegularExpressions.Regex.Match(locatie_zonder_naam, "\d+$").Value = CStr(i + 1) Then
                                 For j = 0 To locatie_gesplitst.Length - 3
                                     locatie_huidige_versie_uitbreidingen = locatie_huidige_versie_uitbreidingen & locatie_gesplitst(j) & "\"
                                 Next
@@ -302,7 +302,7 @@ Partial Public Class MainWindow
                     btn_download_stem_i(i).Content = taal(123, -1)
                     er_is_een_update = True
                     prgbar_installeren_uitbreidingen.Foreground = Brushes.Gold
-                    update_zichtbaar_maken_()
+                    If Antwoord_feedback_aanwezig = False Then update_zichtbaar_maken_()
                     If automatisch_downloaden Then downloaden_update_stem(i + 1)
                 End If
                 grid_updates_stem_i(i).Visibility = Visibility.Visible

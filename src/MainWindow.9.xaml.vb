@@ -37,9 +37,7 @@ Partial Public Class MainWindow
     Public Sub downloaden_update_stem(stem)
         Dim i As Integer
         If bgw_downloaden_uitbreidingen.IsBusy = True Then
-            For i = 0 To 9
-                lbl_status_download_stem_i(i).Content = taal(125)
-            Next
+            lbl_status_download_stem_i(stem - 1).Content = taal(125)
         Else
             If gedownload(stem - 1) = True Then
                 Process.Start(plaats_opslaan_tijdelijke_bestanden & "/Uitbreidingen/Stem " & CInt(stem) & ".msi")
