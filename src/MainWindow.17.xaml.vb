@@ -1,4 +1,0 @@
-Partial Public Class MainWindow
-    Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
-
-End Class

@@ -1,5 +1,0 @@
-Imports System.Media
-Partial Public Class MainWindow
-    Inherits Microsoft.Windows.Controls.Ribbon.RibbonWindow
-
-End Class

@@ -1,6 +1,0 @@
-Imports Microsoft.Windows.Controls.Ribbon
-
-Partial Public Class MainWindow
-    Inherits RibbonWindow
-
-End Class
