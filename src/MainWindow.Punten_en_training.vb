@@ -2,10 +2,7 @@ Imports Microsoft.Windows.Controls.Ribbon
 Partial Public Class MainWindow
     Inherits RibbonWindow
 
-    ''' <summary>
-    '''     ''0 = lijsten_aanmaken, 1 = percentage_weergeven, 2 = gegevens_oefeningen_invullen'
-    ''' </summary>
-    Public Sub bepalen_punten(welke_oef As Integer, Optional herhaling_fout As Boolean = False) 'CARD?'
+    Public Sub bepalen_punten(welke_oef As Integer, Optional herhaling_fout As Boolean = False)
         ' Gemaakte_fouten holds the item's history. It is "" when not yet done and "1" when right
         ' the first time. Each mistake prepends "$F" plus its message, and a later right answer
         ' prepends "$J". Only the newest prefix is tested, so callers must update the record
@@ -40,9 +37,6 @@ Partial Public Class MainWindow
 
         percentage_weergeven()
     End Sub
-    ''' <summary>
-    '''     ''1 = percentage_weergeven'
-    ''' </summary>
     Public Sub resetten_punten_oef(van As Integer, tot As Integer)
         ' Zeroes slots van through tot inclusive, then refreshes only the invul labels.
         For teller4 As Integer = van To tot
@@ -52,19 +46,13 @@ Partial Public Class MainWindow
     End Sub
 
 #Region "invullen"
-    ''' <summary>
-    '''     ''0 = wisselen_van_pagina, 5 = juist_invullen, 7 = fout_invullen, 4 = kindvriendelijke_oefening_controleren, 11 = kleuropmerken, 13 = btn_alles_checked'
-    ''' </summary>
-    Public Sub na_juist_of_fout_invul() 'REAL CARD?'
+    Public Sub na_juist_of_fout_invul()
         punten_weergeven_invul()
         txt_ant_oef_invul.Text = ""
         bepalen_oef_invul()
     End Sub
 
-    ''' <summary>
-    '''     ''0 = na_juist_of_fout_invul, 8 = wisselen_van_pagina, 11 = resultaatpagina_reset'
-    ''' </summary>
-    Public Sub punten_weergeven_invul() 'REAL CARD?'
+    Public Sub punten_weergeven_invul()
         If oef_nu_steekproef = "-1" Then
             ' The check gives either "True" or a count, hence the ToString test before converting.
             If controleren_alle_oefeningen_gemaakt(1).ToString = "True" Then
@@ -95,9 +83,6 @@ Partial Public Class MainWindow
     End Sub
 #End Region
 #Region "percentage_weergeven"
-    ''' <summary>
-    '''     ''0 = lijsten_aanmaken, 1 = bepalen_punten, 11 = resultaatpagina_reset'
-    ''' </summary>
     Public Sub percentage_weergeven()
         'From decimal to procentage '
         Dim result As Double
@@ -162,9 +147,6 @@ Partial Public Class MainWindow
     End Sub
 #End Region
 
-    ''' <summary>
-    '''     ''0 = bepalen_oef_training, 1 = bepalen_oef_werkwoorden, 4 = bepalen_oef_invul, 5 = werkwoorden_weergeven_oefening,  8 = ?Keuzewerkwoorden_weergeven? (is niet mogelijk om oefening te overslagen), 11 = vorige_oef_weergeven, 12 = volgende_oef_weergeven, 13 = vorige_oef_invul, 14 = volgende_oef_invul'
-    ''' </summary>
     Public Function bepalen_nieuwe_oefening(soort_oef As Integer, vorige_oef As Integer, op_volgorde As String, fouten_herhalen As String)
         If soort_oef = 1 Or soort_oef = 2 Or soort_oef = 3 Then
             Dim Nieuwe_oefening As String
@@ -249,9 +231,6 @@ Partial Public Class MainWindow
     End Function
 #Region "training"
 
-    ''' <summary>
-    '''     ''0 = wisselen_van_pagina, 3 = fout_training, 8 = juist_training'
-    ''' </summary>
     Public Sub bepalen_oef_training()
         stpnl_knop_controleren_training.Visibility = Visibility.Visible
         stpnl_knoppen_juist_fout_training.Visibility = Visibility.Hidden
@@ -350,9 +329,6 @@ Partial Public Class MainWindow
 
     End Sub
 #End Region
-    ''' <summary>
-    '''     ''1 = wisselen_van_pagina'
-    ''' </summary>
     Public Sub antwoord_weergeven_training()
 
         If gegevens_oef_actief(0, 1) = "0" Then
@@ -416,9 +392,6 @@ Partial Public Class MainWindow
         na_juist_of_fout_training()
     End Sub
 
-    ''' <summary>
-    '''     ''0 = fout_training, 1 = juist_training'
-    ''' </summary>
     Public Sub na_juist_of_fout_training()
         ' Labels first, then colours, then the next question, which may end the session and load
         ' the results page.
@@ -426,9 +399,6 @@ Partial Public Class MainWindow
         percentage_weergeven()
         bepalen_oef_training()
     End Sub
-    ''' <summary>
-    '''     ''0 = na_juist_of_fout_training, 8 = wisselen_van_pagina, 11 = resultaatpagina_reset'
-    ''' </summary>
     Public Sub punten_weergeven_training()
         If oef_nu_steekproef = "-1" Then
             If controleren_alle_oefeningen_gemaakt(3).ToString = "True" Then
