@@ -178,7 +178,7 @@ Partial Public Class MainWindow
 
         ' The hint area starts hidden for every new question, so hints begin again at one
         ' character.
-        Me.Scrl_hint_invul.Visibility = 1
+        Me.Scrl_hint_invul.Visibility = Visibility.Hidden
 
         ' Returns "gedaan" when no question is left. Otherwise it returns the row index of the
         ' next question.
@@ -326,7 +326,7 @@ Partial Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' Visibility 1 is Hidden and 0 is Visible. All three panels are hidden first so exactly one
+    ''' All three panels are hidden first so exactly one
     ''' state shows. For multiple choice the idle state is "Kies!", so passing "Vul in!" with
     ''' soort_oef 2 leaves all three hidden.
     ''' </summary>
@@ -334,34 +334,34 @@ Partial Public Class MainWindow
 
         Select Case soort_oef
             Case 1 'Invul
-                Me.Grid_juist_fout_vul_in_invul.Visibility = 1
-                Me.Grid_fout_invul.Visibility = 1
-                Me.Grid_juist_invul.Visibility = 1
+                Me.Grid_juist_fout_vul_in_invul.Visibility = Visibility.Hidden
+                Me.Grid_fout_invul.Visibility = Visibility.Hidden
+                Me.Grid_juist_invul.Visibility = Visibility.Hidden
 
                 Select Case wat
                     Case "Vul in!"
-                        Me.Grid_juist_fout_vul_in_invul.Visibility = 0
+                        Me.Grid_juist_fout_vul_in_invul.Visibility = Visibility.Visible
                     Case "Fout!"
-                        Me.Grid_fout_invul.Visibility = 0
+                        Me.Grid_fout_invul.Visibility = Visibility.Visible
                         Me.lbl_fout_ingevoerde_invul.Content = foute
                         Me.lbl_fout_juiste_invul.Content = juiste
                     Case "Juist!"
-                        Me.Grid_juist_invul.Visibility = 0
+                        Me.Grid_juist_invul.Visibility = Visibility.Visible
                 End Select
             Case 2 'Meerk
-                Me.Grid_juist_fout_vul_in_meerkeuze.Visibility = 1
-                Me.Grid_fout_meerkeuze.Visibility = 1
-                Me.Grid_juist_meerkeuze.Visibility = 1
+                Me.Grid_juist_fout_vul_in_meerkeuze.Visibility = Visibility.Hidden
+                Me.Grid_fout_meerkeuze.Visibility = Visibility.Hidden
+                Me.Grid_juist_meerkeuze.Visibility = Visibility.Hidden
 
                 Select Case wat
                     Case "Kies!"
-                        Me.Grid_juist_fout_vul_in_meerkeuze.Visibility = 0
+                        Me.Grid_juist_fout_vul_in_meerkeuze.Visibility = Visibility.Visible
                     Case "Fout!"
-                        Me.Grid_fout_meerkeuze.Visibility = 0
+                        Me.Grid_fout_meerkeuze.Visibility = Visibility.Visible
                         Me.lbl_fout_ingevoerde_meerkeuze.Content = foute
                         Me.lbl_fout_juiste_meerkeuze.Content = juiste
                     Case "Juist!"
-                        Me.Grid_juist_meerkeuze.Visibility = 0
+                        Me.Grid_juist_meerkeuze.Visibility = Visibility.Visible
                 End Select
         End Select
     End Sub
@@ -435,7 +435,7 @@ Partial Public Class MainWindow
                     hint = Me.lbl_hint_invul.Content
                     hoeveel_weergeven = Len(hint) + 1
                 Else
-                    Me.Scrl_hint_invul.Visibility = 0
+                    Me.Scrl_hint_invul.Visibility = Visibility.Visible
                 End If
 
                 If Me.Listviewmodel_lijsten.RijCollectie(Me.gegevens_oef_actief(0, 0)).Hint = "" Then
@@ -461,7 +461,7 @@ Partial Public Class MainWindow
                     hint = Me.lbl_hint_training.Content
                     hoeveel_weergeven = Len(hint) + 1
                 Else
-                    Me.Scrl_hint_training.Visibility = 0
+                    Me.Scrl_hint_training.Visibility = Visibility.Visible
                 End If
 
                 If Me.Listviewmodel_lijsten.RijCollectie(Me.gegevens_oef_actief(0, 0)).Hint = "" Then
