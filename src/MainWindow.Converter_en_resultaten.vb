@@ -18,7 +18,7 @@ Partial Public Class MainWindow
     ''' </summary>
     Public Sub bgw_converteren_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgw_converteren.DoWork
         For i As Integer = 0 To convertviewmodel.ConBestandCollectie.Count - 1
-            Select Case (convertviewmodel.ConBestandCollectie.Item(i).Type.ToString)
+            Select Case convertviewmodel.ConBestandCollectie.Item(i).Type
                 Case "exa"
                     Try
                         MessageBox.Show("Controleren op fouten werkt nog niet, beschikbaar in een van de volgende versies!")
@@ -37,9 +37,7 @@ Partial Public Class MainWindow
                             ' give ["hond", "dog"].
                             Dim tabs() As String = Split(lijnen(j), " = ")
                             If tabs.Length = 1 Then
-                                Dim tabs2() As String = Split(lijnen(j), "=")
-                                ReDim tabs(tabs2.Length - 1)
-                                tabs = tabs2
+                                tabs = Split(lijnen(j), "=")
                             End If
                             ' Font lines, lines starting with "***" and lines without any
                             ' separator are dropped. Only the first two parts are written, so
@@ -77,9 +75,7 @@ Partial Public Class MainWindow
                         For j As Integer = 0 To lijnen.Length - 1
                             Dim tabs() As String = Split(lijnen(j), " = ")
                             If tabs.Length = 1 Then
-                                Dim tabs2() As String = Split(lijnen(j), "=")
-                                ReDim tabs(tabs2.Length - 1)
-                                tabs = tabs2
+                                tabs = Split(lijnen(j), "=")
                             End If
                             If tabs(0).StartsWith("[FONT") Or tabs(0).StartsWith("***") Or tabs.Length = 1 Then
 
@@ -101,7 +97,7 @@ Partial Public Class MainWindow
                 Case Else
                     ' Only these three extensions are converted here. Any other extension ends in
                     ' the unsupported-type message.
-                    If convertviewmodel.ConBestandCollectie.Item(i).Type.ToString = "oh4" Or convertviewmodel.ConBestandCollectie.Item(i).Type.ToString = "ohw" Or convertviewmodel.ConBestandCollectie.Item(i).Type.ToString = "oh" Then
+                    If convertviewmodel.ConBestandCollectie.Item(i).Type = "oh4" Or convertviewmodel.ConBestandCollectie.Item(i).Type = "ohw" Or convertviewmodel.ConBestandCollectie.Item(i).Type = "oh" Then
                         Try
                             Dim tekst As String = ""
 
@@ -173,7 +169,7 @@ Partial Public Class MainWindow
     ''' Antwoord 210, Hint 245, Schrijffouten 200 + 35.
     ''' </summary>
     Private Sub Listview_lijsten_SizeChanged(sender As Object, e As System.Windows.SizeChangedEventArgs) Handles Listview_lijsten.SizeChanged
-        Dim min As Integer = Listview_lijsten.ActualWidth.ToString
+        Dim min As Integer = Listview_lijsten.ActualWidth
         min -= GridViewColumn_Gebruiken.ActualWidth + 200
 
         GridViewColumn_Vraag.Width = min / 5 * 1.5
@@ -238,7 +234,7 @@ Partial Public Class MainWindow
     Private Sub txt_toevoegen_a_antwoord_KeyDown(sender As Object, e As KeyEventArgs)
         Try
             If e.Key = Key.Enter Then
-                Dim txt As New TextBox
+                Dim txt As TextBox
                 txt = DirectCast(sender, TextBox)
                 Dim local As Integer = Listview_lijsten.SelectedIndex
                 If txt.Text <> Nothing Then
@@ -273,7 +269,7 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub txt_toevoegen_a_antwoord_LostFocus(sender As Object, e As RoutedEventArgs)
         Try
-            Dim txt As New TextBox
+            Dim txt As TextBox
             txt = DirectCast(sender, TextBox)
             Dim local As Integer = Listview_lijsten.SelectedIndex
             If txt.Text <> Nothing Then
@@ -371,7 +367,7 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub Btn_bepaalde_fouten_opslaan_resultaat_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles Btn_bepaalde_fouten_opslaan_resultaat.Click
-        Dim gekozen As New ComboBoxItem
+        Dim gekozen As ComboBoxItem
         gekozen = DirectCast(Cbox_aantal_fouten_resultaat.SelectedItem, ComboBoxItem)
 
         ' The chosen combo item's text becomes part of the list name, for example "fouten "

@@ -24,7 +24,6 @@ Partial Public Class MainWindow
         Dim verzenddata As String
 
         verzenddata = "<html><head><title>Feedback door " + WebUtility.HtmlEncode(naam) + "</title></head><body><b>" + WebUtility.HtmlEncode(naam) + ":</b> <i>" + WebUtility.HtmlEncode(email) + "</i><br><b>Opmerking:</b><br><i>" + Replace(WebUtility.HtmlEncode(inhoud), ControlChars.NewLine, "<br>") + "</i><br>" + "<hr>" + "<b>" + "Verstuurt om " + WebUtility.HtmlEncode(tijd) + "<br>" + "Versie van de gebruiker: " + My.Application.huidige_versie + "<br/>" + "<u>Kindvriendelijke versie:</u>" + "<br/>"
-        Dim d As Integer = 0
         For d = 0 To 9
             If gegevens_kindvriendelijke_versies(d, 0) = True Then
                 verzenddata = verzenddata + "Stem " + CStr(d + 1) + ": geïnstalleerd"
@@ -129,7 +128,7 @@ einde:
             Dim getal_thema As New System.Random
             Randomize()
             Dim willekeurig_getal As Integer = getal_thema.Next(Ribbon_GAllery_thema_aantal.Items.Count)
-            Dim kleur_thema As New RibbonGalleryItem
+            Dim kleur_thema As RibbonGalleryItem
             kleur_thema = CType(Ribbon_GAllery_thema_aantal.Items(willekeurig_getal), RibbonGalleryItem)
             RibbonGAllery_Thema.SelectedItem = kleur_thema
             thema_instellen()
@@ -139,7 +138,7 @@ einde:
             If bepaald = "" Then
                 Try
                     Dim resDict As New ResourceDictionary
-                    Dim item_geselecteerd As New RibbonGalleryItem
+                    Dim item_geselecteerd As RibbonGalleryItem
                     item_geselecteerd = CType(RibbonGAllery_Thema.SelectedItem, RibbonGalleryItem)
                     Dim naam_thema As String = item_geselecteerd.Name.ToString
 
@@ -205,7 +204,7 @@ einde:
                             themanaam = 8
                     End Select
 
-                    Dim kleur_thema As New RibbonGalleryItem
+                    Dim kleur_thema As RibbonGalleryItem
                     kleur_thema = CType(Ribbon_GAllery_thema_aantal.Items(themanaam), RibbonGalleryItem)
                     RibbonGAllery_Thema.SelectedItem = kleur_thema
                     thema_instellen()

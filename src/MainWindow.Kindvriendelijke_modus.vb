@@ -424,25 +424,24 @@ Partial Public Class MainWindow
             status_recetten(3000)
 
         Else
-            Dim successtop As Integer = procenten
             'gaat af op de procenten en geeft REACTIES
-            If successtop < 25 Then
+            If procenten < 25 Then
                 ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(2, 1, 1))
                 lbl_status.Content = actieve_kindvriendelijke_versie(2, 1, 0)
                 status_recetten(3000)
-            ElseIf successtop < 50 Then
+            ElseIf procenten < 50 Then
                 ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(2, 2, 1))
                 lbl_status.Content = actieve_kindvriendelijke_versie(2, 2, 0)
                 status_recetten(3000)
-            ElseIf successtop < 75 Then
+            ElseIf procenten < 75 Then
                 ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(2, 3, 1))
                 lbl_status.Content = actieve_kindvriendelijke_versie(2, 3, 0)
                 status_recetten(3000)
-            ElseIf successtop < 100 Then
+            ElseIf procenten < 100 Then
                 ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(2, 4, 1))
                 lbl_status.Content = actieve_kindvriendelijke_versie(2, 4, 0)
                 status_recetten(3000)
-            ElseIf successtop = 100 Then
+            ElseIf procenten = 100 Then
                 ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(2, 5, 1))
                 lbl_status.Content = actieve_kindvriendelijke_versie(2, 5, 0)
                 status_recetten(6000)

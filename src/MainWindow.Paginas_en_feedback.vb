@@ -35,7 +35,6 @@ Partial Public Class MainWindow
         downloaden_update_stem(10)
     End Sub
     Public Sub downloaden_update_stem(stem)
-        Dim i As Integer
         If bgw_downloaden_uitbreidingen.IsBusy = True Then
             lbl_status_download_stem_i(stem - 1).Content = taal(125)
         Else

@@ -161,7 +161,6 @@ Partial Public Class MainWindow
                         temp_nieuwe_waarde = 0
                     End If
                 Else
-                    temp_nieuwe_waarde = -1
                     Randomize()
                     temp_nieuwe_waarde = random_.Next(0, Listviewmodel_lijsten.RijCollectie.Count)
                 End If

@@ -236,23 +236,23 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub RibbonGAllery_taal_SelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles RibbonGAllery_taal.SelectionChanged
-        Dim taal_a As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_a As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_a = RibbonGAllery_taal.SelectedItem
-        Dim taal_1 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_1 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_1 = Ribbon_GAllery_taal_aantal.Items(0)
-        Dim taal_2 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_2 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_2 = Ribbon_GAllery_taal_aantal.Items(1)
-        Dim taal_3 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_3 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         ' Items 2 and 3 are swapped in the names and again in the Case order, so gallery item i
         ' always sets Taal i.
         taal_3 = Ribbon_GAllery_taal_aantal.Items(3)
-        Dim taal_4 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_4 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_4 = Ribbon_GAllery_taal_aantal.Items(2)
-        Dim taal_5 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_5 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_5 = Ribbon_GAllery_taal_aantal.Items(4)
-        Dim taal_6 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_6 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_6 = Ribbon_GAllery_taal_aantal.Items(5)
-        Dim taal_7 As New Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        Dim taal_7 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_7 = Ribbon_GAllery_taal_aantal.Items(6)
 
         ' The first Case whose Content matches wins. If none matches, Taal stays unchanged but the
