@@ -27,7 +27,7 @@ Partial Public Class MainWindow
                     End Try
                 Case "txt"
                     Try
-                        Dim tekst As String = Hoofding
+                        Dim tekst As String = hoofding
                         ' Lines are split on CR+LF only. Each line is then parsed as a
                         ' question/answer pair.
                         Dim lijnen() As String = Split(My.Computer.FileSystem.ReadAllText(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam + "." + convertviewmodel.ConBestandCollectie.Item(i).Type, Encoding.Default), vbCrLf)
@@ -70,7 +70,7 @@ Partial Public Class MainWindow
                 ' the target still uses Type_con.
                 Case ""
                     Try
-                        Dim tekst As String = Hoofding
+                        Dim tekst As String = hoofding
                         Dim lijnen() As String = Split(My.Computer.FileSystem.ReadAllText(convertviewmodel.ConBestandCollectie.Item(i).Locatie + convertviewmodel.ConBestandCollectie.Item(i).Naam, Encoding.Default), vbCrLf)
                         For j As Integer = 0 To lijnen.Length - 1
                             Dim tabs() As String = Split(lijnen(j), " = ")
@@ -115,7 +115,7 @@ Partial Public Class MainWindow
                                 End If
                                 If tabs(0).StartsWith("[FONT") Or tabs.Length = 1 Then
                                     If j = 0 Then
-                                        tekst = Hoofding
+                                        tekst = hoofding
                                     End If
                                 Else
                                     tekst = tekst + tabs(0) + "=" + tabs(1)
@@ -165,17 +165,17 @@ Partial Public Class MainWindow
 #Region "Lijsten maken"
     ''' <summary>
     ''' Space left after the Gebruiken column and a 200 px reserve is shared 1.5 : 1.5 : 1.75 : 0.25
-    ''' (five fifths in total). For example, width 1000 and Gebruiken 100 give min 700: Vraag 210,
+    ''' (five fifths in total). For example, width 1000 and Gebruiken 100 give breedte 700: Vraag 210,
     ''' Antwoord 210, Hint 245, Schrijffouten 200 + 35.
     ''' </summary>
     Private Sub Listview_lijsten_SizeChanged(sender As Object, e As System.Windows.SizeChangedEventArgs) Handles Listview_lijsten.SizeChanged
-        Dim min As Integer = Listview_lijsten.ActualWidth
-        min -= GridViewColumn_Gebruiken.ActualWidth + 200
+        Dim breedte As Integer = Listview_lijsten.ActualWidth
+        breedte -= GridViewColumn_Gebruiken.ActualWidth + 200
 
-        GridViewColumn_Vraag.Width = min / 5 * 1.5
-        GridViewColumn_Antwoord.Width = min / 5 * 1.5
-        GridViewColumn_Hint.Width = min / 5 * 1.75
-        GridViewColumn_Schrijffouten.Width = 200 + (min / 5 * 0.25)
+        GridViewColumn_Vraag.Width = breedte / 5 * 1.5
+        GridViewColumn_Antwoord.Width = breedte / 5 * 1.5
+        GridViewColumn_Hint.Width = breedte / 5 * 1.75
+        GridViewColumn_Schrijffouten.Width = 200 + (breedte / 5 * 0.25)
     End Sub
 
     Private Sub Txt_antwoord_lijsten_KeyDown(sender As Object, e As KeyEventArgs)
@@ -199,8 +199,8 @@ Partial Public Class MainWindow
             End If
             ' The count is taken before removing, because SelectedItems shrinks with every
             ' removal. Removing item 0 each time therefore clears the whole selection.
-            Dim min As Integer = Listview_lijsten.SelectedItems.Count - 1
-            For j As Integer = 0 To min
+            Dim laatste_index As Integer = Listview_lijsten.SelectedItems.Count - 1
+            For j As Integer = 0 To laatste_index
                 Listviewmodel_lijsten.RijCollectie.Remove(Listview_lijsten.SelectedItems(0))
             Next
 
@@ -236,17 +236,17 @@ Partial Public Class MainWindow
             If e.Key = Key.Enter Then
                 Dim txt As TextBox
                 txt = DirectCast(sender, TextBox)
-                Dim local As Integer = Listview_lijsten.SelectedIndex
+                Dim rij_index As Integer = Listview_lijsten.SelectedIndex
                 If txt.Text <> Nothing Then
                     ' taal(100, -1) is the grey placeholder text, so it is never stored as an
                     ' answer.
                     If txt.Text <> taal(100, -1) Then
                         ' In VB an empty string equals Nothing, so both start a fresh list without
                         ' a leading line break.
-                        If Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden = Nothing Then
-                            Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden += txt.Text
+                        If Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden = Nothing Then
+                            Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden += txt.Text
                         Else
-                            Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden += ControlChars.CrLf + txt.Text
+                            Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden += ControlChars.CrLf + txt.Text
                         End If
                         txt.Text = ""
                     End If
@@ -271,13 +271,13 @@ Partial Public Class MainWindow
         Try
             Dim txt As TextBox
             txt = DirectCast(sender, TextBox)
-            Dim local As Integer = Listview_lijsten.SelectedIndex
+            Dim rij_index As Integer = Listview_lijsten.SelectedIndex
             If txt.Text <> Nothing Then
                 If txt.Text <> taal(100, -1) Then
-                    If Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden = Nothing Then
-                        Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden += txt.Text
+                    If Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden = Nothing Then
+                        Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden += txt.Text
                     Else
-                        Listviewmodel_lijsten.RijCollectie.Item(local).Collectie_A_antwoorden += ControlChars.CrLf + txt.Text
+                        Listviewmodel_lijsten.RijCollectie.Item(rij_index).Collectie_A_antwoorden += ControlChars.CrLf + txt.Text
                     End If
                     txt.Text = ""
                 End If

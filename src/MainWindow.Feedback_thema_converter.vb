@@ -222,16 +222,16 @@ einde:
 
     Private Sub image_laden_SizeChanged(ByVal sender As System.Object, ByVal e As System.Windows.SizeChangedEventArgs) Handles image_laden.SizeChanged
         If My.Settings.Animatie = True Then
-            Dim fade As New System.Windows.Media.Animation.DoubleAnimation
-            fade.From = 0
-            fade.To = 360
-            fade.Duration = New Duration(TimeSpan.FromSeconds(600))
-            fade.RepeatBehavior = RepeatBehavior.Forever
+            Dim draai_animatie As New System.Windows.Media.Animation.DoubleAnimation
+            draai_animatie.From = 0
+            draai_animatie.To = 360
+            draai_animatie.Duration = New Duration(TimeSpan.FromSeconds(600))
+            draai_animatie.RepeatBehavior = RepeatBehavior.Forever
             Dim draaien As New RotateTransform
             draaien.CenterX = image_laden.ActualWidth / 2
             draaien.CenterY = image_laden.ActualHeight / 2
             image_laden.RenderTransform = draaien
-            draaien.BeginAnimation(RotateTransform.AngleProperty, fade)
+            draaien.BeginAnimation(RotateTransform.AngleProperty, draai_animatie)
         End If
     End Sub
 
@@ -287,12 +287,12 @@ einde:
             '   -Fouten
             Dim naam, naam_con, map, locatie_con, type, type_con, vervangen As String
 
-            naam_con = ""
-            type_con = ""
-            locatie_con = ""
-            map = ""
-            type = "exa"
             naam = ""
+            type = ""
+            naam_con = ""
+            map = ""
+            type_con = "exa"
+            locatie_con = ""
             vervangen = ""
 
             Dim verdeelmap() As String = Split(locatie_2(c), "\")
@@ -305,34 +305,34 @@ einde:
 
             If verdeeltype.Length - 1 > 0 Then
                 For d = 0 To verdeeltype.Length - 3
-                    naam_con = naam_con + verdeeltype(d) + "."
+                    naam = naam + verdeeltype(d) + "."
                 Next
-                naam_con = naam_con + verdeeltype(verdeeltype.Length - 2)
+                naam = naam + verdeeltype(verdeeltype.Length - 2)
             Else
-                naam_con = verdeeltype(0)
+                naam = verdeeltype(0)
             End If
 
             If verdeeltype.Length = 1 Then
-                type_con = ""
+                type = ""
             Else
-                type_con = verdeeltype(verdeeltype.Length - 1)
+                type = verdeeltype(verdeeltype.Length - 1)
             End If
 
             If My.Settings.Converter_vervangen = True Then
                 vervangen = "True"
-                locatie_con = naam_con
+                naam_con = naam
             Else
                 vervangen = "False"
-                If type_con = "exa" Then
-                    locatie_con = naam_con + " gecontroleerd"
+                If type = "exa" Then
+                    naam_con = naam + " gecontroleerd"
                 Else
-                    locatie_con = naam_con + " geconverteerd"
+                    naam_con = naam + " geconverteerd"
                 End If
             End If
 
-            naam = map
+            locatie_con = map
 
-            convertviewmodel.AddNewConbestand(naam_con, map, locatie_con, type_con, type, naam, vervangen)
+            convertviewmodel.AddNewConbestand(naam, map, naam_con, type, type_con, locatie_con, vervangen)
         Next
 
 
@@ -352,14 +352,14 @@ einde:
                 convertviewmodel.ConBestandCollectie.Item(d).Fouten = convertviewmodel.ConBestandCollectie.Item(d).Fouten + "Bestand bestaat niet! "
             End If
 
-            Dim bool_ja As Boolean = True
+            Dim niet_ondersteund As Boolean = True
             For c = 0 To ondersteunde_bestanden.Length - 1
                 If convertviewmodel.ConBestandCollectie.Item(d).Type = ondersteunde_bestanden(c) Then
-                    bool_ja = False
+                    niet_ondersteund = False
                 End If
             Next
 
-            If bool_ja = True Then
+            If niet_ondersteund = True Then
                 convertviewmodel.ConBestandCollectie.Item(d).Fouten = convertviewmodel.ConBestandCollectie.Item(d).Fouten + "Bestandstype niet ondersteunt (mogelijlk verkeerde convertering)! "
             End If
         Next

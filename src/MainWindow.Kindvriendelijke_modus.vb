@@ -177,15 +177,15 @@ Partial Public Class MainWindow
                         For Each stukje As String In Files_1
                             uitbreiding = stukje
                             If My.Computer.FileSystem.FileExists(uitbreiding) Then
-                                Dim omgekeerd() As String = Split(uitbreiding, "\")
-                                Dim laatste_nummer As String = omgekeerd(omgekeerd.Length - 2)
+                                Dim locatie_gesplitst() As String = Split(uitbreiding, "\")
+                                Dim locatie_zonder_naam As String = locatie_gesplitst(locatie_gesplitst.Length - 2)
                                 ' The pack number is the number that ends the parent folder's
                                 ' name. For ...\Examorgana\X4\Hulpbestand.exauitbreiding,
-                                ' omgekeerd(Length - 2) is "X4", so "4" - 1 gives index 3, and
+                                ' locatie_gesplitst(Length - 2) is "X4", so "4" - 1 gives index 3, and
                                 ' "Stem 10" gives index 9. VB converts the digits to a number
                                 ' implicitly.
-                                gegevens_kindvriendelijke_versies(System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value - 1, 0) = "True"
-                                RBtn_keuze_stem_kindversie(System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value - 1).Visibility = Windows.Visibility.Visible
+                                gegevens_kindvriendelijke_versies(System.Text.RegularExpressions.Regex.Match(locatie_zonder_naam, "\d+$").Value - 1, 0) = "True"
+                                RBtn_keuze_stem_kindversie(System.Text.RegularExpressions.Regex.Match(locatie_zonder_naam, "\d+$").Value - 1).Visibility = Windows.Visibility.Visible
                             Else
 
                             End If
@@ -254,11 +254,11 @@ Partial Public Class MainWindow
             For Each stukje As String In Files_1
                 bestands_locatie = stukje
                 If My.Computer.FileSystem.FileExists(bestands_locatie) Then
-                    Dim omgekeerd() As String = Split(bestands_locatie, "\")
-                    Dim laatste_nummer As String = omgekeerd(omgekeerd.Length - 2)
+                    Dim locatie_gesplitst() As String = Split(bestands_locatie, "\")
+                    Dim locatie_zonder_naam As String = locatie_gesplitst(locatie_gesplitst.Length - 2)
                     ' Matches a pack folder by the number that ends its name against the number
                     ' stored in (3,1,0). The first folder that matches is the one loaded.
-                    If System.Text.RegularExpressions.Regex.Match(laatste_nummer, "\d+$").Value = actieve_kindvriendelijke_versie(3, 1, 0) Then
+                    If System.Text.RegularExpressions.Regex.Match(locatie_zonder_naam, "\d+$").Value = actieve_kindvriendelijke_versie(3, 1, 0) Then
                         bestands_locatie_toegankelijk = bestands_locatie
                         Exit For
                     End If
@@ -278,12 +278,12 @@ Partial Public Class MainWindow
         ' Block 0 holds pack-wide entries. Blocks 1 to 3 each have a header line followed by
         ' "description-->file" lines.
         inhoud = Split(My.Computer.FileSystem.ReadAllText(bestands_locatie_toegankelijk, System.Text.Encoding.Default), vbCrLf + "$$$" + vbCrLf)
-        Dim omgekeerde() As String
-        omgekeerde = Split(bestands_locatie_toegankelijk, "\")
+        Dim locatie_delen() As String
+        locatie_delen = Split(bestands_locatie_toegankelijk, "\")
         ' Joins every part except the file name, giving the pack folder with a trailing backslash.
         ' C:\P\Examorgana\X4\Hulpbestand.exauitbreiding gives C:\P\Examorgana\X4\.
-        For j = 0 To omgekeerde.Length - 2
-            map_pad += omgekeerde(j) + "\"
+        For j = 0 To locatie_delen.Length - 2
+            map_pad += locatie_delen(j) + "\"
         Next
         For i = 0 To inhoud.Length - 1
             Select Case i
@@ -395,7 +395,7 @@ Partial Public Class MainWindow
 
         End Try
     End Sub
-    Private Sub RibbonButton1_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Btn_controleren_stemmen_kindvriendelijke_modus.Click
+    Private Sub Btn_controleren_stemmen_kindvriendelijke_modus_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Btn_controleren_stemmen_kindvriendelijke_modus.Click
         controleren_op_uitbreidingen(0)
     End Sub
 
@@ -406,21 +406,21 @@ Partial Public Class MainWindow
         ' -1 means a reaction to a single answer. Any other value is treated as a score
         ' percentage.
         If procenten = -1 Then
-            Dim juist_boolean As Integer
+            Dim reactie_rij As Integer
             ' A correct answer uses row 0 of the array and a wrong answer uses row 1.
             If juist = True Then
-                juist_boolean = 0
+                reactie_rij = 0
             Else
-                juist_boolean = 1
+                reactie_rij = 1
             End If
             Randomize()
             Dim willekeurig = New Random()
             ' Random.Next excludes the upper bound, so this picks a line from 1 up to the count
             ' stored in (x,0,0). A count of "3" gives 1, 2 or 3.
-            Dim willekeurig_getal As Integer = willekeurig.Next(1, actieve_kindvriendelijke_versie(juist_boolean, 0, 0) + 1)
+            Dim willekeurig_getal As Integer = willekeurig.Next(1, actieve_kindvriendelijke_versie(reactie_rij, 0, 0) + 1)
 
-            ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(juist_boolean, willekeurig_getal, 1))
-            lbl_status.Content = actieve_kindvriendelijke_versie(juist_boolean, willekeurig_getal, 0)
+            ME_kindvriendelijke_versie.Source = New Uri(actieve_kindvriendelijke_versie(reactie_rij, willekeurig_getal, 1))
+            lbl_status.Content = actieve_kindvriendelijke_versie(reactie_rij, willekeurig_getal, 0)
             status_recetten(3000)
 
         Else

@@ -54,11 +54,11 @@ Partial Public Class MainWindow
         End If
 
         timer_minuten = ""
-        Dim test As Object
+        Dim rest As Integer
         If modu / 60 >= 1 Then
-            ' This DivRem goes into test only to check the minute count without shrinking modu.
+            ' This DivRem goes into rest only to check the minute count without shrinking modu.
             ' The next call does the actual reduction.
-            If Math.DivRem(modu, 60, test) < 10 Then
+            If Math.DivRem(modu, 60, rest) < 10 Then
                 timer_minuten = "0" & Math.DivRem(modu, 60, modu) & ":"
             Else
                 timer_minuten = Math.DivRem(modu, 60, modu) & ":"

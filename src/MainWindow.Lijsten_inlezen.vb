@@ -53,16 +53,16 @@ Partial Public Class MainWindow
 
                 Try ' de eerste regel voor juiste kolomnamen te hebben + nalezen of er een vraag is stellen + nalezen of er een antwoord moet zijn + invoervelden vullen
 
-                    Dim kolomnamen As String
+                    Dim kolomnamen_regel As Integer
                     ' A first line that starts and ends with "***" is a title line. The column
                     ' header is then looked for on the next line, and data starts after it.
                     If Strings.Left(lijst_opgedeeld(0), 3) = Right(lijst_opgedeeld(0), 3) And Right(lijst_opgedeeld(0), 3) = "***" Then
-                        kolomnamen = 1
+                        kolomnamen_regel = 1
                         aantal_basis_regels = 1
                     Else
-                        kolomnamen = 0
+                        kolomnamen_regel = 0
                     End If
-                    Dim header_opgedeeld As String() = Split(If(kolomnamen < lijst_opgedeeld.Length, lijst_opgedeeld(kolomnamen), ""), "===")
+                    Dim header_opgedeeld As String() = Split(If(kolomnamen_regel < lijst_opgedeeld.Length, lijst_opgedeeld(kolomnamen_regel), ""), "===")
 
                     ' Only a line that "===" splits into exactly two parts counts as a header.
                     ' Without one (or with only a title line), the default names are used and the
@@ -158,10 +158,10 @@ Partial Public Class MainWindow
             Gegevens_geopende_lijsten(0, 0) = 0
 
             For teller As Integer = 1 To Gegevens_geopende_lijsten(1, 0)
-                Dim call_back As String() = Split(Gegevens_geopende_lijsten(1, teller), "\")
+                Dim locatie_gesplitst As String() = Split(Gegevens_geopende_lijsten(1, teller), "\")
                 ' The display name is the file name up to its first ".ex". For example,
                 ' "C:\data\verbs.exl" gives "verbs".
-                Dim bestandslocaties As String() = Split(call_back(call_back.Length - 1), ".ex")
+                Dim bestandslocaties As String() = Split(locatie_gesplitst(locatie_gesplitst.Length - 1), ".ex")
 
                 Gegevens_geopende_lijsten(0, teller) = bestandslocaties(0)
                 Gegevens_geopende_lijsten(0, 0) += 1

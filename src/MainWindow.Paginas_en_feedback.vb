@@ -104,16 +104,16 @@ Partial Public Class MainWindow
         fadeInStoryboard.Children.Add(animatie)
         Storyboard.SetTargetProperty(animatie, New PropertyPath(Control.OpacityProperty))
 
-        Dim resultaten_pagina As String
-        Dim mailadressen() As String
+        Dim te_tonen_pagina As String
+        Dim registratie_gegevens() As String
         If bepaald = False Then
-            resultaten_pagina = welke_pagina_nu
+            te_tonen_pagina = welke_pagina_nu
         Else
-            resultaten_pagina = welke_pagina
+            te_tonen_pagina = welke_pagina
         End If
 
         Btn_statusbar_home.Visibility = Windows.Visibility.Visible
-        Select Case resultaten_pagina
+        Select Case te_tonen_pagina
 
             Case ""
 
@@ -170,15 +170,15 @@ Partial Public Class MainWindow
                     Storyboard.SetTargetName(animatie, Pagina_feedback.Name)
                     fadeInStoryboard.Begin(Pagina_feedback)
                 End If
-                mailadressen = Split(My.Settings.Registratie, vbNewLine)
-                If mailadressen.Length = 6 Then
+                registratie_gegevens = Split(My.Settings.Registratie, vbNewLine)
+                If registratie_gegevens.Length = 6 Then
 
                     lbl_titel_registrie.Text = taal(196)
-                    txt_naam_registratie.Text = mailadressen(0)
+                    txt_naam_registratie.Text = registratie_gegevens(0)
                     txt_besturingssysteem_registratie.Text = My.Computer.Info.OSFullName
                     txt_examorgana_versie_registratie.Text = My.Application.huidige_versie
-                    txt_email_registratie.Text = mailadressen(3)
-                    txt_leeftijd_registratie.Text = mailadressen(5)
+                    txt_email_registratie.Text = registratie_gegevens(3)
+                    txt_leeftijd_registratie.Text = registratie_gegevens(5)
                     txt_computer_naam_registratie.Text = My.Computer.Name
                 Else
                     lbl_titel_registrie.Text = taal(197)

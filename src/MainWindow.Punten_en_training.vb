@@ -198,22 +198,22 @@ Partial Public Class MainWindow
     ''' </summary>
     Public Function controleren_alle_oefeningen_gemaakt(welke_oef As Integer)
         Dim nummer_blanco_oef As Integer = 0
-        For teller_cao4 As Integer = 0 To Listviewmodel_lijsten.RijCollectie.Count - 1
-            If Listviewmodel_lijsten.RijCollectie(teller_cao4).Gebruiken = True Then
-                If Listviewmodel_lijsten.RijCollectie(teller_cao4).Gemaakte_fouten = "" Then
+        For teller As Integer = 0 To Listviewmodel_lijsten.RijCollectie.Count - 1
+            If Listviewmodel_lijsten.RijCollectie(teller).Gebruiken = True Then
+                If Listviewmodel_lijsten.RijCollectie(teller).Gemaakte_fouten = "" Then
                     nummer_blanco_oef += 1
                 Else
                     Select Case welke_oef
                         Case 1
-                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller_cao4).Gemaakte_fouten.StartsWith("$F") Then
+                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller).Gemaakte_fouten.StartsWith("$F") Then
                                 nummer_blanco_oef += 1
                             End If
                         Case 2
-                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller_cao4).Gemaakte_fouten.StartsWith("$F") Then
+                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller).Gemaakte_fouten.StartsWith("$F") Then
                                 nummer_blanco_oef += 1
                             End If
                         Case 3
-                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller_cao4).Gemaakte_fouten.StartsWith("$F") Then
+                            If oef_nu_fouten_herhalen And Listviewmodel_lijsten.RijCollectie(teller).Gemaakte_fouten.StartsWith("$F") Then
                                 nummer_blanco_oef += 1
                             End If
                     End Select

@@ -118,14 +118,14 @@ Partial Public Class MainWindow
 
     Public Sub recente_lijsten_weergeven()
         class_verzameling_recente_lijsten.Verzameling_recente_lijsten.Clear()
-        Dim arrData() As String = Split(My.Settings.Recente_lijsten, vbNewLine)
-        For i = 0 To arrData.Length - 1
-            Dim arrData2() As String = Split(arrData(i), ":::")
+        Dim regels() As String = Split(My.Settings.Recente_lijsten, vbNewLine)
+        For i = 0 To regels.Length - 1
+            Dim delen() As String = Split(regels(i), ":::")
             ' Entries are stored as "name:::location" per line. Lines that don't split into
             ' exactly two parts, such as the trailing blank line, are skipped.
-            If arrData2.Length <> 2 Then
+            If delen.Length <> 2 Then
             Else
-                class_verzameling_recente_lijsten.AddNew_recent_bestand(arrData2(0), arrData2(1))
+                class_verzameling_recente_lijsten.AddNew_recent_bestand(delen(0), delen(1))
             End If
         Next
         If class_verzameling_recente_lijsten.Verzameling_recente_lijsten.Count = 0 Then
@@ -134,8 +134,8 @@ Partial Public Class MainWindow
             class_verzameling_recente_lijsten.AddNew_recent_bestand("Geen", " ")
         ElseIf class_verzameling_recente_lijsten.Verzameling_recente_lijsten.Count > 10 Then
             My.Settings.Recente_lijsten = ""
-            For i = class_verzameling_recente_lijsten.Verzameling_recente_lijsten.Count - 10 To arrData.Length - 1
-                My.Settings.Recente_lijsten = My.Settings.Recente_lijsten + arrData(i) + vbNewLine
+            For i = class_verzameling_recente_lijsten.Verzameling_recente_lijsten.Count - 10 To regels.Length - 1
+                My.Settings.Recente_lijsten = My.Settings.Recente_lijsten + regels(i) + vbNewLine
             Next
             My.Settings.Save()
         End If
@@ -236,18 +236,16 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub RibbonGAllery_taal_SelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles RibbonGAllery_taal.SelectionChanged
-        Dim taal_a As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
-        taal_a = RibbonGAllery_taal.SelectedItem
+        Dim taal_gekozen As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
+        taal_gekozen = RibbonGAllery_taal.SelectedItem
         Dim taal_1 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_1 = Ribbon_GAllery_taal_aantal.Items(0)
         Dim taal_2 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_2 = Ribbon_GAllery_taal_aantal.Items(1)
         Dim taal_3 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
-        ' Items 2 and 3 are swapped in the names and again in the Case order, so gallery item i
-        ' always sets Taal i.
-        taal_3 = Ribbon_GAllery_taal_aantal.Items(3)
+        taal_3 = Ribbon_GAllery_taal_aantal.Items(2)
         Dim taal_4 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
-        taal_4 = Ribbon_GAllery_taal_aantal.Items(2)
+        taal_4 = Ribbon_GAllery_taal_aantal.Items(3)
         Dim taal_5 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
         taal_5 = Ribbon_GAllery_taal_aantal.Items(4)
         Dim taal_6 As Microsoft.Windows.Controls.Ribbon.RibbonGalleryItem
@@ -257,14 +255,14 @@ Partial Public Class MainWindow
 
         ' The first Case whose Content matches wins. If none matches, Taal stays unchanged but the
         ' language is still reloaded.
-        Select Case taal_a.Content
+        Select Case taal_gekozen.Content
             Case taal_1.Content
                 My.Settings.Taal = 0
             Case taal_2.Content
                 My.Settings.Taal = 1
-            Case taal_4.Content
-                My.Settings.Taal = 2
             Case taal_3.Content
+                My.Settings.Taal = 2
+            Case taal_4.Content
                 My.Settings.Taal = 3
             Case taal_5.Content
                 My.Settings.Taal = 4
@@ -296,34 +294,34 @@ Partial Public Class MainWindow
         End If
     End Sub
     Private Sub Btn_save_feedback_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Btn_save_feedback.Click
-        Dim MsgResult As Object
+        Dim bestandsnaam As Object
         Dim dlg As New Microsoft.Win32.SaveFileDialog
         dlg.DefaultExt = ".html"
         dlg.Filter = "Examorgana 13-feedback (html)|*.html"
         dlg.Title = taal(160)
         dlg.ShowDialog()
-        MsgResult = dlg.FileName
+        bestandsnaam = dlg.FileName
         Try
             ' A cancelled dialog leaves FileName empty, which compares equal to Nothing, so
             ' nothing is copied.
-            If MsgResult = Nothing Then
+            If bestandsnaam = Nothing Then
 
             Else
-                If My.Computer.FileSystem.FileExists(MsgResult) = True Then
+                If My.Computer.FileSystem.FileExists(bestandsnaam) = True Then
                     Try
                         ' CopyFile without overwrite throws if the target exists, so the old file
                         ' is removed first.
-                        My.Computer.FileSystem.DeleteFile(MsgResult)
+                        My.Computer.FileSystem.DeleteFile(bestandsnaam)
                     Catch ex As Exception
                     End Try
                 End If
                 ' LocalPath decodes every escape, so the source is the page's own local path.
-                My.Computer.FileSystem.CopyFile(Webbrowser_feedback_antwoord.Source.LocalPath, MsgResult)
+                My.Computer.FileSystem.CopyFile(Webbrowser_feedback_antwoord.Source.LocalPath, bestandsnaam)
 
                 Try
                     ' Opens the saved file with its default handler. A failure here does not count
                     ' as a failed save.
-                    Process.Start(MsgResult)
+                    Process.Start(bestandsnaam)
                 Catch ex As Exception
                 End Try
             End If

@@ -161,7 +161,7 @@ Partial Public Class MainWindow
                 Exit Sub
             End If
 
-            antw_niet_weer = RANDOM_.Next(0, Me.oef_nu_aantal_keuzes)
+            antw_niet_weer = random_.Next(0, Me.oef_nu_aantal_keuzes)
         Loop While antw_niet_weer = Me.gegevens_oef_actief(1, 0) Or Me.Rbtn_keuze_oef_meerkeuze(antw_niet_weer).IsEnabled = False
 
         Me.Rbtn_keuze_oef_meerkeuze(antw_niet_weer).IsEnabled = False
@@ -255,7 +255,7 @@ Partial Public Class MainWindow
                     Randomize()
                     ' Next(0, 2) yields 0 or 1. The direction is stored as text and compared with
                     ' "0" below.
-                    Me.gegevens_oef_actief(0, 1) = RANDOM_.Next(0, 2)
+                    Me.gegevens_oef_actief(0, 1) = random_.Next(0, 2)
             End Select
 
             If Me.gegevens_oef_actief(0, 1) = "0" Then
